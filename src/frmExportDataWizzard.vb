@@ -440,7 +440,7 @@ Public Class frmExportDataWizzard
                                 Case ProgramFor.HeadQuarter
                                     loadDateFromText = ""
                                     loadDateToText = ""
-                                Case ProgramFor.Region
+                                Case ProgramFor.Branch
                                     loadDateFromText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddYears(-20))
                                     loadDateToText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddDays(1))
                             End Select
@@ -576,7 +576,7 @@ Public Class frmExportDataWizzard
                         Case ProgramFor.HeadQuarter
                             loadDateFromText = ""
                             loadDateToText = ""
-                        Case ProgramFor.Region
+                        Case ProgramFor.Branch
                             loadDateFromText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddYears(-20))
                             loadDateToText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddDays(1))
                     End Select
@@ -736,14 +736,14 @@ Public Class frmExportDataWizzard
                 Select Case GlobalVariable.programType
                     Case ProgramFor.HeadQuarter
                         Me.currentDataGroupFor = 2
-                    Case ProgramFor.Region
+                    Case ProgramFor.Branch
                         Me.currentDataGroupFor = 1
                 End Select
             Case ExportDataWizzardFormType.TransferDataDirectLink
                 Select Case GlobalVariable.programType
                     Case ProgramFor.HeadQuarter
                         Me.currentDataGroupFor = 1
-                    Case ProgramFor.Region
+                    Case ProgramFor.Branch
                         Me.currentDataGroupFor = 2
                 End Select
         End Select

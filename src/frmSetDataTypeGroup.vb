@@ -125,9 +125,9 @@ Public Class frmSetDataTypeGroup
         ' Must run before the combo is loaded, because every query is filtered by this value.
         ' Other program types leave it at 0.
         Select Case programType
-            Case ProgramFor.ManageData
+            Case ProgramFor.HeadQuarter
                 currentDataGroupFor = 2
-            Case ProgramFor.ExportData
+            Case ProgramFor.Branch
                 currentDataGroupFor = 1
         End Select
 

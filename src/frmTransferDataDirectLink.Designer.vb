@@ -87,7 +87,7 @@ Partial Class frmTransferDataDirectLink
         'xcmdExportSelectedProduct
         '
         Me.xcmdExportSelectedProduct.AdjustImageLocation = New System.Drawing.Point(0, 0)
-        Me.xcmdExportSelectedProduct.BtnShape = MyXPButton.emunType.BtnShape.Recta
+        Me.xcmdExportSelectedProduct.BtnShape = MyXPButton.emunType.BtnShape.Rectangle
         Me.xcmdExportSelectedProduct.BtnStyle = MyXPButton.emunType.XPStyle.UseColor
         Me.xcmdExportSelectedProduct.ButtonColorA = System.Drawing.Color.FromArgb(CType(CType(250, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.xcmdExportSelectedProduct.ButtonColorB = System.Drawing.Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(234, Byte), Integer))
@@ -209,7 +209,7 @@ Partial Class frmTransferDataDirectLink
         'xcmdExportPrevious
         '
         Me.xcmdExportPrevious.AdjustImageLocation = New System.Drawing.Point(0, 0)
-        Me.xcmdExportPrevious.BtnShape = MyXPButton.emunType.BtnShape.Recta
+        Me.xcmdExportPrevious.BtnShape = MyXPButton.emunType.BtnShape.Rectangle
         Me.xcmdExportPrevious.BtnStyle = MyXPButton.emunType.XPStyle.UseColor
         Me.xcmdExportPrevious.ButtonColorA = System.Drawing.Color.FromArgb(CType(CType(250, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.xcmdExportPrevious.ButtonColorB = System.Drawing.Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(234, Byte), Integer))
@@ -224,7 +224,7 @@ Partial Class frmTransferDataDirectLink
         'xcmdExportNext
         '
         Me.xcmdExportNext.AdjustImageLocation = New System.Drawing.Point(0, 0)
-        Me.xcmdExportNext.BtnShape = MyXPButton.emunType.BtnShape.Recta
+        Me.xcmdExportNext.BtnShape = MyXPButton.emunType.BtnShape.Rectangle
         Me.xcmdExportNext.BtnStyle = MyXPButton.emunType.XPStyle.UseColor
         Me.xcmdExportNext.ButtonColorA = System.Drawing.Color.FromArgb(CType(CType(250, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.xcmdExportNext.ButtonColorB = System.Drawing.Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(234, Byte), Integer))
@@ -239,7 +239,7 @@ Partial Class frmTransferDataDirectLink
         'xcmdExportData
         '
         Me.xcmdExportData.AdjustImageLocation = New System.Drawing.Point(0, 0)
-        Me.xcmdExportData.BtnShape = MyXPButton.emunType.BtnShape.Recta
+        Me.xcmdExportData.BtnShape = MyXPButton.emunType.BtnShape.Rectangle
         Me.xcmdExportData.BtnStyle = MyXPButton.emunType.XPStyle.UseColor
         Me.xcmdExportData.ButtonColorA = System.Drawing.Color.FromArgb(CType(CType(250, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.xcmdExportData.ButtonColorB = System.Drawing.Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(234, Byte), Integer))
@@ -448,7 +448,7 @@ Partial Class frmTransferDataDirectLink
         'xcmdCancel
         '
         Me.xcmdCancel.AdjustImageLocation = New System.Drawing.Point(0, 0)
-        Me.xcmdCancel.BtnShape = MyXPButton.emunType.BtnShape.Recta
+        Me.xcmdCancel.BtnShape = MyXPButton.emunType.BtnShape.Rectangle
         Me.xcmdCancel.BtnStyle = MyXPButton.emunType.XPStyle.UseColor
         Me.xcmdCancel.ButtonColorA = System.Drawing.Color.FromArgb(CType(CType(250, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.xcmdCancel.ButtonColorB = System.Drawing.Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(234, Byte), Integer))

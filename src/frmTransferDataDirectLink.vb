@@ -297,7 +297,7 @@ Public Class frmTransferDataDirectLink
 
                             Case "4"
                                 Select Case programType
-                                    Case ProgramFor.Shop
+                                    Case ProgramFor.Branch
                                         strExportDateFrom = ""
                                         strExportDateTo = ""
 
@@ -448,7 +448,7 @@ Public Class frmTransferDataDirectLink
         ' currentDataGroupFor must be set here, before the group combo and the product button use
         ' it below.
         Select Case CType(programType, ProgramFor)
-            Case ProgramFor.Shop
+            Case ProgramFor.Branch
                 currentDataGroupFor = CType(DataGroupFor.Shop, Integer)
 
             Case ProgramFor.HeadQuarter

@@ -1,0 +1,3 @@
+Public Class frmSelectTransferReport
+    Inherits System.Windows.Forms.Form
+End Class
