@@ -130,9 +130,11 @@ INSERT INTO Members (MemberID, MemberCode, MemberFirstName, UpdateDate) VALUES (
         mainManageData = Nothing
         Dim failure As Exception = Nothing
         Dim started As Boolean = False
+        Dim closer As New Timer With {.Interval = 100}
+        AddHandler closer.Tick, Sub() CloseMessageBoxes()
+        closer.Start()
         Dim ticker As New Timer With {.Interval = 100}
         AddHandler ticker.Tick, Sub()
-                                    CloseMessageBoxes()
                                     If started OrElse mainManageData Is Nothing OrElse Not mainManageData.Visible Then Return
                                     started = True
                                     Try
@@ -144,8 +146,8 @@ INSERT INTO Members (MemberID, MemberCode, MemberFirstName, UpdateDate) VALUES (
                                 End Sub
         ticker.Start()
         ManageMainModule.main()
-        ticker.Stop()
         ticker.Dispose()
+        closer.Dispose()
         If failure IsNot Nothing Then Throw New Exception("Step failed: " & failure.Message, failure)
     End Sub
 
@@ -154,7 +156,7 @@ INSERT INTO Members (MemberID, MemberCode, MemberFirstName, UpdateDate) VALUES (
             If form.GetType().Name.Contains("MessageBox") Then
                 Dim textField = form.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                 MessageTexts.Add(form.Text & ": " & If(textField Is Nothing, "", CStr(textField.GetValue(form))))
-                form.Close()
+                form.DialogResult = DialogResult.OK
             End If
         Next
     End Sub
