@@ -116,6 +116,9 @@ INSERT INTO Members (MemberID, MemberCode, MemberFirstName, UpdateDate) VALUES (
         Return folder & Path.DirectorySeparatorChar
     End Function
 
+    ''' <summary>The answer given to the file and folder dialogs the program opens.</summary>
+    Public DialogAnswer As DialogResult = DialogResult.OK
+
     ''' <summary>Texts of the message boxes closed while the program ran.</summary>
     Public ReadOnly MessageTexts As New List(Of String)
 
@@ -157,9 +160,16 @@ INSERT INTO Members (MemberID, MemberCode, MemberFirstName, UpdateDate) VALUES (
                 Dim textField = form.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                 MessageTexts.Add(form.Text & ": " & If(textField Is Nothing, "", CStr(textField.GetValue(form))))
                 form.DialogResult = DialogResult.OK
+            ElseIf form.GetType().Name = "DialogForm" Then
+                Dim openButton As Button = AllControls(form).OfType(Of Button).FirstOrDefault(Function(b) b.Text = "Open")
+                If DialogAnswer = DialogResult.OK AndAlso openButton IsNot Nothing Then openButton.PerformClick() Else form.DialogResult = DialogAnswer
             End If
         Next
     End Sub
+
+    Public Function AllControls(parent As Control) As IEnumerable(Of Control)
+        Return parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(AllControls(c)))
+    End Function
 
     ''' <summary>Lets the program's message loop run while a modal step waits.</summary>
     Public Sub Pump(Optional times As Integer = 5)
