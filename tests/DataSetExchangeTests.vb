@@ -1,0 +1,38 @@
+Public Class DataSetExchangeTests
+    <Fact>
+    Public Sub AutoExportSendsMembersChangedSinceTheLastRecordedExport()
+        CreateDatabase("pmd_ds1", RegionSeed("pmd_ds1", "pmd_ds2"))
+        CreateDatabase("pmd_ds2")
+        Dim exchange As String = NewExchangeDirectory()
+        Dim engine = ImportTests.Engine("pmd_ds1", exchange)
+        Dim message As String = ""
+        Dim dataSets(-1) As DataSet
+        Using branch = Connect("pmd_ds1"), hq = Connect("pmd_ds2")
+            Assert.True(engine.AutoExportRedeemRewardPointDataToHQ(branch, 1, dataSets, message))
+            Assert.Equal(2, dataSets.Length)
+            For Each ds In dataSets
+                Assert.True(engine.AutoImportDataSetToHQ(hq, ds, message))
+                Assert.True(engine.AutoSetDataInDataSetExportToHQAtBranch(branch, ds, message))
+            Next
+            Threading.Thread.Sleep(1100)
+            Exec(branch, "INSERT INTO Members (MemberID, MemberCode, UpdateDate) VALUES (51, 'M51', NOW())")
+            Assert.True(engine.AutoExportRedeemRewardPointDataToHQ(branch, 1, dataSets, message))
+        End Using
+        Assert.Equal(1L, CLng(Scalar("pmd_ds2", "Select Count(*) From Members")))
+        Assert.Equal("51", String.Join(",", dataSets(0).Tables("Members").Rows.Cast(Of DataRow).Select(Function(r) r("MemberID"))))
+    End Sub
+
+    <Fact>
+    Public Sub SelectedProductExportHoldsOnlyTheChosenProducts()
+        CreateDatabase("pmd_ds1", RegionSeed("pmd_ds1", "pmd_ds2"))
+        Dim exchange As String = NewExchangeDirectory()
+        Using conn = Connect("pmd_ds1")
+            Assert.True(ImportTests.Engine("pmd_ds1", exchange).ExportSelectProductDataToSendFolder(conn, 2, 1, 3, "101", 0, -1))
+        End Using
+        Dim ds As New DataSet()
+        ds.ReadXml(Directory.GetFiles(Path.Combine(exchange, "Send"), "2_24_1_3_*.xml").Single(), XmlReadMode.ReadSchema)
+        Assert.Equal("101", String.Join(",", ds.Tables("Products").Rows.Cast(Of DataRow).Select(Function(r) r("ProductID"))))
+        Assert.Equal("11", String.Join(",", ds.Tables("ProductDept").Rows.Cast(Of DataRow).Select(Function(r) r("ProductDeptID"))))
+        Assert.Empty(ds.Tables("ProductPrice").Rows)
+    End Sub
+End Class
