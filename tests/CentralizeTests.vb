@@ -1,11 +1,6 @@
 Public Class CentralizeTests
     Private Const Centralize As String = "<entry name=""CentralizeMode"">1</entry>"
 
-    Private Shared Sub ClickToolbar(main As frmMainManageData, button As ToolBarButton)
-        main.GetType().GetMethod("tlbManageData_ButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
-            Invoke(main, {main.tlbManageData, New ToolBarButtonClickEventArgs(button)})
-    End Sub
-
     <Fact>
     Public Sub TransferFromBranchWritesIntoTheBranchDatabasesAndLogsHere()
         CreateDatabase("pmd_hq", RegionSeed("pmd_hq", "pmd_c2", "pmd_c3"))

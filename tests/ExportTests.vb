@@ -94,7 +94,7 @@ Public Class ExportRuleTests
     Public Sub EmptyBoundsTakeRowsChangedSinceTheLastExportWhileNormalModeTakesAll()
         CreateDatabase("pmd_exp", RegionSeed("pmd_exp", "pmd_exp2"))
         Dim exchange As String = NewExchangeDirectory()
-        Dim engine As New pRoMiSeExportImportDataProcess("127.0.0.1", "pmd_exp", 1, 1, exchange, exchange, 60, pRoMiSe_ManageData_Class.ProgramFor.HeadQuarter)
+        Dim engine = ImportTests.Engine("pmd_exp", exchange)
         Using conn = Connect("pmd_exp")
             Assert.True(engine.ExportDataToSendFolder(2, conn, 2, 1, 3, "", "", 0, -1, ProgramCommandData.Normal))
             Threading.Thread.Sleep(1100)
@@ -119,7 +119,7 @@ Public Class ExportRuleTests
     Public Sub AFailedWriteLeavesNoFileAndNoExportLog()
         CreateDatabase("pmd_exp", RegionSeed("pmd_exp", "pmd_exp2") & "DROP TABLE TransferDataLogForCentralize;")
         Dim exchange As String = NewExchangeDirectory()
-        Dim engine As New pRoMiSeExportImportDataProcess("127.0.0.1", "pmd_exp", 1, 1, exchange, exchange, 60, pRoMiSe_ManageData_Class.ProgramFor.HeadQuarter)
+        Dim engine = ImportTests.Engine("pmd_exp", exchange)
         Using conn = Connect("pmd_exp")
             Assert.False(engine.ExportDataToSendFolder(2, conn, 2, 1, 3, "", "", 0, 5, ProgramCommandData.Normal))
         End Using

@@ -15,11 +15,6 @@ Public Class TerminalTests
         End Try
     End Sub
 
-    Private Shared Sub ClickToolbar(main As frmMainManageData, button As ToolBarButton)
-        main.GetType().GetMethod("tlbManageData_ButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
-            Invoke(main, {main.tlbManageData, New ToolBarButtonClickEventArgs(button)})
-    End Sub
-
     <Fact>
     Public Sub ToTerminalFillsEachTerminalDatabaseOfTheShops()
         CreateDatabase("pmd_t1")

@@ -167,6 +167,12 @@ INSERT INTO Members (MemberID, MemberCode, MemberFirstName, UpdateDate) VALUES (
         Next
     End Sub
 
+    ''' <summary>Clicks a button of the main window's toolbar.</summary>
+    Public Sub ClickToolbar(main As frmMainManageData, button As ToolBarButton)
+        main.GetType().GetMethod("tlbManageData_ButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+            Invoke(main, {main.tlbManageData, New ToolBarButtonClickEventArgs(button)})
+    End Sub
+
     Public Function AllControls(parent As Control) As IEnumerable(Of Control)
         Return parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(AllControls(c)))
     End Function

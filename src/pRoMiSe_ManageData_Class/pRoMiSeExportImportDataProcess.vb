@@ -140,11 +140,13 @@ Namespace Global.pRoMiSe_ManageData_Class
         End Function
 
         ''' <summary>
-        ''' The data and SQL files waiting in a folder, oldest name first.
+        ''' The data and SQL files waiting in a folder, from one sending shop or from all with -1, in
+        ''' the order of their names.
         ''' </summary>
-        Private Shared Function ExchangeFiles(ByVal folder As String) As String()
+        Private Shared Function ExchangeFiles(ByVal folder As String, Optional ByVal fromShopID As Integer = -1) As String()
             Return Directory.GetFiles(folder).Where(Function(f) (f.EndsWith(".xml", StringComparison.OrdinalIgnoreCase) OrElse f.EndsWith(".sql", StringComparison.OrdinalIgnoreCase)) AndAlso
-                                                        FileNameParts(f) IsNot Nothing).OrderBy(Function(f) Path.GetFileName(f)).ToArray()
+                                                        FileNameParts(f) IsNot Nothing AndAlso (fromShopID = -1 OrElse FileNameParts(f)(2) = fromShopID)).
+                                                  OrderBy(Function(f) Path.GetFileName(f)).ToArray()
         End Function
 
         Private Shared Sub MarkDelivered(ByVal filePath As String)
@@ -503,7 +505,7 @@ Namespace Global.pRoMiSe_ManageData_Class
                 Return False
             End Try
             Try
-                Dim files() As String = ExchangeFiles(ExchangeFolder("Receive")).Where(Function(f) fromShopID = -1 OrElse FileNameParts(f)(2) = fromShopID).ToArray()
+                Dim files() As String = ExchangeFiles(ExchangeFolder("Receive"), fromShopID)
                 ReportSQL.CreateTransferLogTempForCurrentImport(conn)
                 For i As Integer = 0 To files.Length - 1
                     ShowProgress(lblDisplay, pgbDisplay, "Import " & Path.GetFileName(files(i)), i + 1, files.Length)
@@ -544,7 +546,7 @@ Namespace Global.pRoMiSe_ManageData_Class
                 Return False
             End Try
             Try
-                Dim files() As String = ExchangeFiles(ExchangeFolder("Send")).Where(Function(f) fromShopID = -1 OrElse FileNameParts(f)(2) = fromShopID).ToArray()
+                Dim files() As String = ExchangeFiles(ExchangeFolder("Send"), fromShopID)
                 For i As Integer = 0 To files.Length - 1
                     ShowProgress(lblDisplay, pgbDisplay, "Import " & Path.GetFileName(files(i)), i + 1, files.Length)
                     Dim target As DataTable = ListSQL("Select IPAddress, DatabaseName From ProductRegion Where ProductLevelID = @p0", conn, Nothing, FileNameParts(files(i))(3))
