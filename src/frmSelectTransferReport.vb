@@ -194,11 +194,25 @@ Public Class frmSelectTransferReport
         Next
     End Sub
 
+    ''' <summary>Column names of the reports with their English captions, in the order of their text IDs.</summary>
+    Private Shared ReadOnly ColumnCaptions() As String = {"RegionName|Region", "ProductLevelName|Shop", "LogDay|Day", "FileName|File Name", "FileDateTime|File Time",
+        "DataTypeName|Data Type", "TransferDateTime|Transfer Time", "FromProductLevelName|From Shop", "ToProductLevelName|To Shop", "Success|Success",
+        "RegionID|Region ID", "SuccessSynchronizeDataFrom|Synchronized", "LastSynchronizeDate|Last Synchronize", "ImportTime|Import Time", "ImportFrom|Import From",
+        "ImportTo|Import To", "ImportDetail|Detail", "ExportDate|Export Time", "StaffCode|Staff", "BatchID|Batch", "CreateBatchDateTime|Batch Time",
+        "FromShopName|From Shop", "ToShopName|To Shop", "ExportDateTime|Export Time", "LogResultCode|Result"}
+
+    ''' <summary>The caption of a report column; a data type column keeps its name.</summary>
+    Private Shared Function Caption(ByVal columnName As String) As String
+        Dim index As Integer = Array.FindIndex(ColumnCaptions, Function(c) c.StartsWith(columnName & "|"))
+        If index = -1 Then Return columnName
+        Return langManageData.GetLanguageText(4, 30 + index, ColumnCaptions(index).Split("|"c)(1))
+    End Function
+
     Private Shared Sub FillListView(ByVal lvwData As ListView, ByVal dtData As DataTable, ByVal columns() As String)
         lvwData.Items.Clear()
         lvwData.Columns.Clear()
         For Each column As String In columns
-            lvwData.Columns.Add(column, 120)
+            lvwData.Columns.Add(Caption(column), 120)
         Next
         For Each row As DataRow In dtData.Rows
             lvwData.Items.Add(New ListViewItem(columns.Select(Function(c) If(TypeOf row(c) Is Date, CDate(row(c)).ToString("yyyy-MM-dd HH:mm:ss"), row(c).ToString())).ToArray()))

@@ -41,7 +41,7 @@ Public Class ReportTests
                                                          frm.Close()
                                                      End Sub)
         Assert.Equal(4, sendReport.Length)
-        Assert.Equal("RegionName|ProductLevelName|Product|Staff", sendReport(0))
+        Assert.Equal("Region|Shop|Product|Staff", sendReport(0))
         Assert.Equal("East|Shop Five||", sendReport(1))
         Assert.Equal("South|Shop Four||", sendReport(2))
         Assert.Matches("^South\|Shop Three\|\d{4}-\d\d-\d\d \d\d:\d\d:\d\d\|\d{4}-", sendReport(3))
@@ -56,7 +56,7 @@ Public Class ReportTests
                                                             receiveReport = Show(frm, 1)
                                                             frm.Close()
                                                         End Sub)
-        Assert.Equal({"RegionName|ProductLevelName|Product|Staff", "East|Shop Five||", "North|Shop One", "North|Shop Two||"}, receiveReport.Select(Function(r) If(r.StartsWith("North|Shop One|2"), "North|Shop One", r)).ToArray())
+        Assert.Equal({"Region|Shop|Product|Staff", "East|Shop Five||", "North|Shop One", "North|Shop Two||"}, receiveReport.Select(Function(r) If(r.StartsWith("North|Shop One|2"), "North|Shop One", r)).ToArray())
     End Sub
 
     <Fact>
@@ -76,10 +76,10 @@ Public Class ReportTests
                                                             importLog = Show(frm, 6)
                                                             frm.Close()
                                                         End Sub)
-        Assert.Equal({"LogDay|ProductLevelName|Product|Staff"}, month.Take(1).ToArray())
+        Assert.Equal({"Day|Shop|Product|Staff"}, month.Take(1).ToArray())
         Assert.Equal(2, month.Length)
         Assert.StartsWith(CStr(Now.Day) & "|Shop Three|", month(1))
-        Assert.Equal("RegionName|ProductLevelName|Product|Staff", day(0))
+        Assert.Equal("Region|Shop|Product|Staff", day(0))
         Assert.Equal(3, day.Length)
         Assert.Equal(3, dayFiles.Length)
         Assert.Single(yesterday)
