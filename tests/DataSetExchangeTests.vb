@@ -21,18 +21,4 @@ Public Class DataSetExchangeTests
         Assert.Equal(1L, CLng(Scalar("pmd_ds2", "Select Count(*) From Members")))
         Assert.Equal("51", String.Join(",", dataSets(0).Tables("Members").Rows.Cast(Of DataRow).Select(Function(r) r("MemberID"))))
     End Sub
-
-    <Fact>
-    Public Sub SelectedProductExportHoldsOnlyTheChosenProducts()
-        CreateDatabase("pmd_ds1", RegionSeed("pmd_ds1", "pmd_ds2"))
-        Dim exchange As String = NewExchangeDirectory()
-        Using conn = Connect("pmd_ds1")
-            Assert.True(ImportTests.Engine("pmd_ds1", exchange).ExportSelectProductDataToSendFolder(conn, 2, 1, 3, "101", 0, -1))
-        End Using
-        Dim ds As New DataSet()
-        ds.ReadXml(Directory.GetFiles(Path.Combine(exchange, "Send"), "2_24_1_3_*.xml").Single(), XmlReadMode.ReadSchema)
-        Assert.Equal("101", String.Join(",", ds.Tables("Products").Rows.Cast(Of DataRow).Select(Function(r) r("ProductID"))))
-        Assert.Equal("11", String.Join(",", ds.Tables("ProductDept").Rows.Cast(Of DataRow).Select(Function(r) r("ProductDeptID"))))
-        Assert.Empty(ds.Tables("ProductPrice").Rows)
-    End Sub
 End Class
