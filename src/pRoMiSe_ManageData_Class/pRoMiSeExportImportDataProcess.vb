@@ -181,27 +181,26 @@ Namespace Global.pRoMiSe_ManageData_Class
         End Function
 
         ''' <summary>
-        ''' The condition that keeps a table's rows of the sending shop, or of the chosen products,
-        ''' with its values from index 0 of the parameters.
+        ''' The condition that keeps a table's rows of the sending shop, given as @p0, or for the
+        ''' Selected Product data type the rows of the chosen products, given as the first
+        ''' productCount parameters.
         ''' </summary>
-        Private Shared Function ShopCondition(ByVal tableName As String, ByVal dataTypeID As Integer, ByVal shopID As Integer, ByVal productIDs() As Object, ByRef values As List(Of Object)) As String
-            Dim productsOfShop As String
+        Private Shared Function RowCondition(ByVal tableName As String, ByVal dataTypeID As Integer, ByVal productCount As Integer) As String
+            Dim products As String
             If dataTypeID = DataTypeSelectedProduct Then
-                values.AddRange(productIDs)
-                productsOfShop = "Select p.ProductID From Products p Where p.ProductID IN (" & ParameterList(0, productIDs.Length) & ")"
+                products = ParameterList(0, productCount)
                 Select Case tableName
                     Case "ProductGroup"
-                        Return "t.ProductGroupID IN (Select pd.ProductGroupID From ProductDept pd, Products p Where p.ProductDeptID = pd.ProductDeptID AND p.ProductID IN (" & ParameterList(0, productIDs.Length) & "))"
+                        Return "t.ProductGroupID IN (Select pd.ProductGroupID From ProductDept pd, Products p Where p.ProductDeptID = pd.ProductDeptID AND p.ProductID IN (" & products & "))"
                     Case "ProductDept"
-                        Return "t.ProductDeptID IN (Select p.ProductDeptID From Products p Where p.ProductID IN (" & ParameterList(0, productIDs.Length) & "))"
+                        Return "t.ProductDeptID IN (Select p.ProductDeptID From Products p Where p.ProductID IN (" & products & "))"
                     Case Else
-                        Return "t.ProductID IN (" & productsOfShop & ")"
+                        Return "t.ProductID IN (" & products & ")"
                 End Select
             End If
 
-            productsOfShop = "Select p.ProductID From Products p, ProductDept pd, ProductGroup pg Where p.ProductDeptID = pd.ProductDeptID AND " &
-                             "pd.ProductGroupID = pg.ProductGroupID AND pg.ProductLevelID = @p0"
-            values.Add(shopID)
+            products = "Select p.ProductID From Products p, ProductDept pd, ProductGroup pg Where p.ProductDeptID = pd.ProductDeptID AND " &
+                       "pd.ProductGroupID = pg.ProductGroupID AND pg.ProductLevelID = @p0"
             Select Case tableName
                 Case "ProductGroup", "ProductLevel", "ProductRegion"
                     Return "t.ProductLevelID = @p0"
@@ -210,11 +209,10 @@ Namespace Global.pRoMiSe_ManageData_Class
                 Case "Products"
                     Return "t.ProductDeptID IN (Select pd.ProductDeptID From ProductDept pd, ProductGroup pg Where pd.ProductGroupID = pg.ProductGroupID AND pg.ProductLevelID = @p0)"
                 Case "ProductPrice", "PComponentGroup", "ProductComponent"
-                    Return "t.ProductID IN (" & productsOfShop & ")"
+                    Return "t.ProductID IN (" & products & ")"
                 Case "CompanyProfile"
                     Return "t.CompanyID = @p0"
                 Case Else
-                    values.Clear()
                     Return "1 = 1"
             End Select
         End Function
@@ -232,8 +230,8 @@ Namespace Global.pRoMiSe_ManageData_Class
                                             ByVal dateFrom As Date?, ByVal dateTo As Date?, Optional ByVal productIDs() As Object = Nothing) As DataSet
             Dim ds As New DataSet("pRoMiSeManageData")
             For Each tableName As String In FindDataType(dataTypeID).Tables
-                Dim values As New List(Of Object)
-                Dim strSQL As String = "Select t.* From " & tableName & " t Where " & ShopCondition(tableName, dataTypeID, shopID, productIDs, values)
+                Dim values As New List(Of Object)(If(dataTypeID = DataTypeSelectedProduct, productIDs, New Object() {shopID}))
+                Dim strSQL As String = "Select t.* From " & tableName & " t Where " & RowCondition(tableName, dataTypeID, values.Count)
                 If HasUpdateDate(conn, tableName) Then
                     If dateFrom.HasValue Then
                         strSQL &= " AND t.UpdateDate >= @p" & values.Count
