@@ -293,13 +293,13 @@ Namespace Global.pRoMiSe_ManageData_Class
         End Function
 
         ''' <summary>
-        ''' Logs the export in TransferDataLog and writes the DataSet into Send/. When the write
-        ''' fails, the file and the log are removed and False is returned.
+        ''' Logs the export in TransferDataLog and writes the DataSet into Send/. The export time is
+        ''' taken before the data is read, so the next export since this one misses no change. When
+        ''' the write fails, the file and the log are removed and False is returned.
         ''' </summary>
-        Private Function SaveDataSetToSendFolder(ByVal conn As MySqlConnection, ByVal ds As DataSet, ByVal dataTypeID As Integer, ByVal toRegionID As Integer,
+        Private Function SaveDataSetToSendFolder(ByVal conn As MySqlConnection, ByVal ds As DataSet, ByVal exportTime As Date, ByVal dataTypeID As Integer, ByVal toRegionID As Integer,
                                                  ByVal fromShopID As Integer, ByVal toShopID As Integer, ByVal staffID As Integer, ByVal batchDetailID As Integer,
                                                  Optional ByVal sqlMasterFile As String = Nothing) As Boolean
-            Dim exportTime As Date = Now
             Dim fileName As String = NewFileName(toRegionID, dataTypeID, fromShopID, toShopID, exportTime, If(sqlMasterFile Is Nothing, ".xml", ".sql"))
             Dim filePath As String = Nothing
             Dim logID As Integer = -1
@@ -339,6 +339,7 @@ Namespace Global.pRoMiSe_ManageData_Class
                                                ByVal batchDetailID As Integer, ByVal command As ProgramCommandData) As Boolean
             If command = ProgramCommandData.cmdTransferDataType Then dataTypeID = DataTypeTransferSetting
             Dim ds As DataSet
+            Dim exportTime As Date = Now
             Try
                 Dim fromBound, toBound As Date?
                 ExportBounds(conn, dataTypeID, fromShopID, toShopID, dateFrom, dateTo, fromBound, toBound)
@@ -347,7 +348,7 @@ Namespace Global.pRoMiSe_ManageData_Class
                 WriteErrorLog("Export data type " & dataTypeID & " from shop " & fromShopID & " to shop " & toShopID & ": " & ex.Message)
                 Return False
             End Try
-            Return SaveDataSetToSendFolder(conn, ds, dataTypeID, toRegionID, fromShopID, toShopID, staffID, batchDetailID)
+            Return SaveDataSetToSendFolder(conn, ds, exportTime, dataTypeID, toRegionID, fromShopID, toShopID, staffID, batchDetailID)
         End Function
 
         Public Function ExportDataToSendFolder(ByVal dataTypeID As Integer, ByVal conn As MySqlConnection, ByVal toRegionID As Integer, ByVal fromShopID As Integer,
@@ -375,13 +376,14 @@ Namespace Global.pRoMiSe_ManageData_Class
         Public Function ExportSelectProductDataToSendFolder(ByVal conn As MySqlConnection, ByVal toRegionID As Integer, ByVal fromShopID As Integer, ByVal toShopID As Integer,
                                                             ByVal productIDList As String, ByVal staffID As Integer, ByVal batchDetailID As Integer) As Boolean
             Dim ds As DataSet
+            Dim exportTime As Date = Now
             Try
                 ds = ReadDataTypeTables(conn, DataTypeSelectedProduct, fromShopID, Nothing, Nothing, IDList(productIDList))
             Catch ex As Exception
                 WriteErrorLog("Export selected products to shop " & toShopID & ": " & ex.Message)
                 Return False
             End Try
-            Return SaveDataSetToSendFolder(conn, ds, DataTypeSelectedProduct, toRegionID, fromShopID, toShopID, staffID, batchDetailID)
+            Return SaveDataSetToSendFolder(conn, ds, exportTime, DataTypeSelectedProduct, toRegionID, fromShopID, toShopID, staffID, batchDetailID)
         End Function
 
         ''' <summary>
@@ -390,7 +392,7 @@ Namespace Global.pRoMiSe_ManageData_Class
         ''' </summary>
         Public Function GenerateSQLFileToSendFolder(ByVal sqlMasterFile As String, ByVal conn As MySqlConnection, ByVal toRegionID As Integer,
                                                     ByVal fromShopID As Integer, ByVal toShopID As Integer) As Boolean
-            Return SaveDataSetToSendFolder(conn, Nothing, DataTypeSQLFile, toRegionID, fromShopID, toShopID, 0, -1, sqlMasterFile)
+            Return SaveDataSetToSendFolder(conn, Nothing, Now, DataTypeSQLFile, toRegionID, fromShopID, toShopID, 0, -1, sqlMasterFile)
         End Function
 
         ''' <summary>
@@ -516,7 +518,7 @@ Namespace Global.pRoMiSe_ManageData_Class
                 Dim pairs As DataTable = ReportSQL.GetFromAndToShopFromTransferExportLogTempTable(conn).DefaultView.ToTable(True, "FromShopID", "ToShopID")
                 For Each pair As DataRow In pairs.Rows
                     Dim senderShopID As Integer = CInt(pair("FromShopID")), receiverShopID As Integer = CInt(pair("ToShopID"))
-                    If Not SaveDataSetToSendFolder(conn, ReportSQL.ExportUpdateExportLogDataSet(conn, senderShopID, receiverShopID), DataTypeExportLogStatus,
+                    If Not SaveDataSetToSendFolder(conn, ReportSQL.ExportUpdateExportLogDataSet(conn, senderShopID, receiverShopID), Now, DataTypeExportLogStatus,
                                                    RegionOfShop(conn, senderShopID), receiverShopID, senderShopID, 0, -1) Then allImported = False
                 Next
                 ReportSQL.DropTransferLogTempForCurrentImport(conn)
