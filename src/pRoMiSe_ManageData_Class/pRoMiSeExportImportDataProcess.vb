@@ -483,6 +483,18 @@ Namespace Global.pRoMiSe_ManageData_Class
         End Function
 
         ''' <summary>
+        ''' An open connection, or Nothing with the error written to the error log.
+        ''' </summary>
+        Private Function ConnectOrLogError(ByVal ipAddress As String, ByVal databaseName As String, ByVal work As String) As MySqlConnection
+            Try
+                Return DBUtil.EstablishConnection(ipAddress, databaseName)
+            Catch ex As Exception
+                WriteErrorLog(work & ": " & ex.Message)
+                Return Nothing
+            End Try
+        End Function
+
+        ''' <summary>
         ''' The region of a shop, from ProductRegion, or -1.
         ''' </summary>
         Private Shared Function RegionOfShop(ByVal conn As MySqlConnection, ByVal shopID As Integer) As Integer
@@ -497,13 +509,8 @@ Namespace Global.pRoMiSe_ManageData_Class
         ''' </summary>
         Public Function ImportDataFromReceiveFolder(ByVal fromShopID As Integer, ByVal lblDisplay As Label, ByVal pgbDisplay As ProgressBar, ByVal command As ProgramCommandData) As Boolean
             Dim allImported As Boolean = True
-            Dim conn As MySqlConnection
-            Try
-                conn = DBUtil.EstablishConnection(_ipAddress, _databaseName)
-            Catch ex As Exception
-                WriteErrorLog("Import: " & ex.Message)
-                Return False
-            End Try
+            Dim conn As MySqlConnection = ConnectOrLogError(_ipAddress, _databaseName, "Import")
+            If conn Is Nothing Then Return False
             Try
                 Dim files() As String = ExchangeFiles(ExchangeFolder("Receive"), fromShopID)
                 ReportSQL.CreateTransferLogTempForCurrentImport(conn)
@@ -538,13 +545,8 @@ Namespace Global.pRoMiSe_ManageData_Class
         Public Function ImportDataFromSendFolderCentralizeMode(ByVal fromShopID As Integer, ByVal lblDisplay As Label, ByVal pgbDisplay As ProgressBar,
                                                                ByVal command As ProgramCommandData, ByVal ipAddress As String, ByVal databaseName As String) As Boolean
             Dim allImported As Boolean = True
-            Dim conn As MySqlConnection
-            Try
-                conn = DBUtil.EstablishConnection(ipAddress, databaseName)
-            Catch ex As Exception
-                WriteErrorLog("Import to branch: " & ex.Message)
-                Return False
-            End Try
+            Dim conn As MySqlConnection = ConnectOrLogError(ipAddress, databaseName, "Import to branch")
+            If conn Is Nothing Then Return False
             Try
                 Dim files() As String = ExchangeFiles(ExchangeFolder("Send"), fromShopID)
                 For i As Integer = 0 To files.Length - 1
