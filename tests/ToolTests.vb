@@ -62,6 +62,25 @@ Public Class ToolTests
     End Sub
 
     <Fact>
+    Public Sub ScheduleInCentralizeModeSavesTheTransferTypesToo()
+        Dim reopened As String = Nothing
+        RunProgram(Settings("<entry name=""CentralizeMode"">1</entry>"), Sub(main)
+                                                                            Dim frm As New frmSetScheduleSynchronizeData()
+                                                                            frm.Show()
+                                                                            frm.tbcExportSchedule.SelectedTab = frm.tbpTransferToBranch
+                                                                            frm.lstTransferData.SelectedIndex = 3
+                                                                            frm.xcmdSelectTransferData.PerformClick()
+                                                                            frm.xcmdOk.PerformClick()
+                                                                            Dim again As New frmSetScheduleSynchronizeData()
+                                                                            again.Show()
+                                                                            reopened = String.Join(",", again.lstSelectTransferData.Items.Cast(Of Object))
+                                                                            again.Close()
+                                                                        End Sub)
+        Assert.Equal("4", New AMS.Profile.Xml With {.Name = SettingsPath}.GetValue("ManageDataSetting", "TranferToBranchDataType", ""))
+        Assert.Equal("Shop Profile", reopened)
+    End Sub
+
+    <Fact>
     Public Sub DataTypeGroupSaveRewritesTheGroupInTheOrderShown()
         RunProgram(Settings(), Sub(main)
                                    Dim frm As New frmSetDataTypeGroup()
