@@ -45,8 +45,6 @@ Namespace Global.pRoMiSe_ManageData_Class
 
         Private ReadOnly _ipAddress As String
         Private ReadOnly _databaseName As String
-        Private ReadOnly _regionID As Integer
-        Private ReadOnly _computerID As Integer
         Private ReadOnly _exchangeDirectory As String
         Private ReadOnly _currentDirectory As String
         Private ReadOnly _maxFileDayInBackup As Integer
@@ -63,8 +61,6 @@ Namespace Global.pRoMiSe_ManageData_Class
                        ByVal exchangeDirectory As String, ByVal currentDirectory As String, ByVal maxFileDayInBackup As Integer, ByVal programFor As ProgramFor)
             _ipAddress = ipAddress
             _databaseName = databaseName
-            _regionID = regionID
-            _computerID = computerID
             _exchangeDirectory = exchangeDirectory
             _currentDirectory = currentDirectory
             _maxFileDayInBackup = maxFileDayInBackup
