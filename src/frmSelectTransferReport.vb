@@ -138,13 +138,12 @@ Public Class frmSelectTransferReport
         clsImportExportReportSQL.ClearDataInImportExportFileReportTempTable(manageConn)
         Dim folder As String = Path.Combine(strManageDataDirectory, folderName)
         If Directory.Exists(folder) Then
-            For Each filePath As String In Directory.GetFiles(folder)
-                ' <ToRegionID>_<DataTypeID>_<FromShopID>_<ToShopID>_<yyyyMMddHHmmss>.xml or .sql
-                Dim parts() As String = Path.GetFileNameWithoutExtension(filePath).Split("_"c)
+            For Each filePath As String In pRoMiSeExportImportDataProcess.ExchangeFiles(folder)
+                Dim parts() As Integer = pRoMiSeExportImportDataProcess.FileNameParts(filePath)
                 Dim fileTime As Date
-                If Path.GetExtension(filePath) = ".bak" OrElse parts.Length <> 5 OrElse Not parts.Take(4).All(Function(p) IsNumeric(p)) OrElse
-                   Not Date.TryParseExact(parts(4), "yyyyMMddHHmmss", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, fileTime) Then Continue For
-                clsImportExportReportSQL.InsertDataIntoImportExportFileReportTempTable(manageConn, CInt(parts(0)), CInt(parts(1)), CInt(parts(2)), CStr(CInt(parts(3))), fileTime, Path.GetFileName(filePath))
+                If Not Date.TryParseExact(Path.GetFileNameWithoutExtension(filePath).Split("_"c)(4), "yyyyMMddHHmmss", Globalization.CultureInfo.InvariantCulture,
+                                          Globalization.DateTimeStyles.None, fileTime) Then Continue For
+                clsImportExportReportSQL.InsertDataIntoImportExportFileReportTempTable(manageConn, parts(0), parts(1), parts(2), CStr(parts(3)), fileTime, Path.GetFileName(filePath))
             Next
         End If
         clsImportExportReportSQL.InsertExportFileDataTypeTemp(manageConn)

@@ -125,7 +125,7 @@ Namespace Global.pRoMiSe_ManageData_Class
         ''' ToRegionID, DataTypeID, FromShopID and ToShopID of a file name, or Nothing when the name
         ''' is not one of the program's.
         ''' </summary>
-        Private Shared Function FileNameParts(ByVal filePath As String) As Integer()
+        Friend Shared Function FileNameParts(ByVal filePath As String) As Integer()
             Dim parts() As String = Path.GetFileNameWithoutExtension(filePath).Split("_"c)
             Dim numbers(3) As Integer
             If parts.Length <> 5 Then Return Nothing
@@ -139,7 +139,7 @@ Namespace Global.pRoMiSe_ManageData_Class
         ''' The data and SQL files waiting in a folder, from one sending shop or from all with -1, in
         ''' the order of their names.
         ''' </summary>
-        Private Shared Function ExchangeFiles(ByVal folder As String, Optional ByVal fromShopID As Integer = -1) As String()
+        Friend Shared Function ExchangeFiles(ByVal folder As String, Optional ByVal fromShopID As Integer = -1) As String()
             Return Directory.GetFiles(folder).Where(Function(f) (f.EndsWith(".xml", StringComparison.OrdinalIgnoreCase) OrElse f.EndsWith(".sql", StringComparison.OrdinalIgnoreCase)) AndAlso
                                                         FileNameParts(f) IsNot Nothing AndAlso (fromShopID = -1 OrElse FileNameParts(f)(2) = fromShopID)).
                                                   OrderBy(Function(f) Path.GetFileName(f)).ToArray()
