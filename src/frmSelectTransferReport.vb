@@ -126,8 +126,12 @@ Public Class frmSelectTransferReport
                 ShowTable(clsImportLogSQL.GetImportLogDetail(manageConn, shopID(cboFromShop.SelectedIndex), fromDate, toDate, "Order by ImportTime"),
                           "ImportTime", "ImportFrom", "ImportTo", "ImportDetail", "ExportDate", "StaffCode")
             Case ReportType.BatchDetail
-                ShowTable(clsTransferLogSQL.GetTransferBatchDetailReport(manageConn, fromDate, toDate, shopID(cboFromShop.SelectedIndex)),
-                          "BatchID", "CreateBatchDateTime", "FromShopName", "ToShopName", "DataTypeName", "FileName", "ExportDateTime", "LogResultCode")
+                ' The batch query takes one shop, so "All" runs it for each shop of the list.
+                Dim dtBatch As New DataTable
+                For Each batchShopID As Integer In If(cboFromShop.SelectedIndex = 0, shopID.Skip(1).ToArray(), {shopID(cboFromShop.SelectedIndex)})
+                    dtBatch.Merge(clsTransferLogSQL.GetTransferBatchDetailReport(manageConn, fromDate, toDate, batchShopID))
+                Next
+                ShowTable(dtBatch, "BatchID", "CreateBatchDateTime", "FromShopName", "ToShopName", "DataTypeName", "FileName", "ExportDateTime", "LogResultCode")
         End Select
     End Sub
 

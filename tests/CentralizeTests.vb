@@ -49,6 +49,8 @@ Public Class CentralizeTests
         Assert.Equal("1,2", Scalar("pmd_hq", "Select Group_Concat(ShopID Order by BatchID) From TransferDataLogBatchDetail").ToString())
         Assert.Equal(6L, CLng(Scalar("pmd_hq", "Select Count(*) From TransferDataLogForCentralize tl, TransferDataLogBatchDetail tb Where tl.BatchID = tb.BatchID AND tl.FromShopID = tb.ShopID AND tl.DataType = 2")))
         Assert.Equal(3, ListBatch("pmd_hq", 1).Rows.Count)
+        ' Import Branch marks each file's row imported, with its time.
+        Assert.Equal(3, ListBatch("pmd_hq", 1).Rows.Cast(Of DataRow).Count(Function(r) CInt(r("LogResultCode")) = 2 AndAlso Not IsDBNull(r("ImportDateTime"))))
         ' Each file went into the database of its target shop, then to Backup.
         Assert.Equal(4L, CLng(Scalar("pmd_c2", "Select Count(*) From TransferDataLog Where GroupType = 2")))
         Assert.Equal(2L, CLng(Scalar("pmd_c3", "Select Count(*) From TransferDataLog Where GroupType = 2")))

@@ -90,17 +90,19 @@ Public Class ReportTests
     Public Sub LogReportsListTransfersSynchronizationAndBatches()
         CreateDatabase("pmd_hq", RegionSeed("pmd_hq", "pmd_c2", "pmd_c3"))
         CreateDatabase("pmd_c2")
-        Dim transfer() As String = Nothing, sync() As String = Nothing, batch() As String = Nothing
+        Dim transfer() As String = Nothing, sync() As String = Nothing, batch() As String = Nothing, allBatches() As String = Nothing
         RunProgram(SettingsXml("pmd_hq", NewExchangeDirectory(), extra:="<entry name=""CentralizeMode"">1</entry>"),
                    Sub(main)
                        Dim engine = clsImportExportData
                        engine.DirectExportImportData(New List(Of TransferDataCriteria) From {TransferDataCriteria.NewDataCriteria(2, "", "")}, manageConn, "127.0.0.1", "pmd_c2", 1, 2, 1, 3, 0)
                        Dim batchID = engine.CreateNewBatchDetailForExportData(manageConn, 1)
                        engine.ExportDataToSendFolder(2, manageConn, 2, 1, 3, "", "", 0, batchID, ProgramCommandData.Normal)
+                       engine.ExportDataToSendFolder(2, manageConn, 2, 2, 4, "", "", 0, engine.CreateNewBatchDetailForExportData(manageConn, 2), ProgramCommandData.Normal)
                        Dim frm As New frmSelectTransferReport()
                        frm.Show()
                        transfer = Show(frm, 4)
                        sync = Show(frm, 5)
+                       allBatches = Show(frm, 7)
                        frm.cboFromShop.SelectedIndex = 1
                        batch = Show(frm, 7)
                        frm.Close()
@@ -110,5 +112,7 @@ Public Class ReportTests
         Assert.Equal(5, sync.Length)
         Assert.Equal(2, batch.Length)
         Assert.Contains("|Shop One|Shop Three|Staff|2_2_1_3_", batch(1))
+        Assert.Equal(3, allBatches.Length)
+        Assert.Contains("|Shop Two|Shop Four|Staff|2_2_2_4_", allBatches(2))
     End Sub
 End Class

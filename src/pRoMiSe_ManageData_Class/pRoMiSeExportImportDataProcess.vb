@@ -536,7 +536,8 @@ Namespace Global.pRoMiSe_ManageData_Class
 
         ''' <summary>
         ''' Centralize mode: imports each file in Send/ into the database of its target shop, as
-        ''' ProductRegion names it.
+        ''' ProductRegion names it, and writes the import time and result on the file's
+        ''' TransferDataLogForCentralize row here.
         ''' </summary>
         Public Function ImportDataFromSendFolderCentralizeMode(ByVal fromShopID As Integer, ByVal lblDisplay As Label, ByVal pgbDisplay As ProgressBar,
                                                                ByVal command As ProgramCommandData, ByVal ipAddress As String, ByVal databaseName As String) As Boolean
@@ -548,14 +549,17 @@ Namespace Global.pRoMiSe_ManageData_Class
                 For i As Integer = 0 To files.Length - 1
                     ShowProgress(lblDisplay, pgbDisplay, "Import " & Path.GetFileName(files(i)), i + 1, files.Length)
                     Dim target As DataTable = ListSQL("Select IPAddress, DatabaseName From ProductRegion Where ProductLevelID = @p0", conn, Nothing, FileNameParts(files(i))(3))
+                    Dim imported As Boolean = False
                     Try
                         Using branchConn As MySqlConnection = DBUtil.EstablishConnection(CStr(target.Rows(0)("IPAddress")), CStr(target.Rows(0)("DatabaseName")))
-                            If Not ImportFile(branchConn, files(i), False) Then allImported = False
+                            imported = ImportFile(branchConn, files(i), False)
                         End Using
                     Catch ex As Exception
                         WriteErrorLog("Import " & Path.GetFileName(files(i)) & " to branch: " & ex.Message)
-                        allImported = False
                     End Try
+                    If Not imported Then allImported = False
+                    ExecuteSQL("Update TransferDataLogForCentralize Set ImportDateTime = @p0, LogResultCode = @p1 Where FileName = @p2", conn, Nothing,
+                               Now, If(imported, ResultImported, ResultFailed), Path.GetFileName(files(i)))
                 Next
             Finally
                 conn.Close()
