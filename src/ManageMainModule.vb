@@ -126,6 +126,8 @@ Module ManageMainModule
             pgbDisplayProgressData = mainManageData.pgbDataProgress
             ' Blocks until the main window closes; the connection is closed only after that.
             Application.Run(mainManageData)
+            ' Taken out of the tray while the display is still open.
+            nfiMain.Visible = False
             manageConn.Close()
         Catch ex As Exception
             MessageBox.Show(ex.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)

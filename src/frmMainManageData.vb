@@ -207,8 +207,9 @@ Public Class frmMainManageData
         End If
     End Sub
     Private Sub mniPreference_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mniPreference.Click
-        Dim frmSetPreferenceSetting As New frmSetPreference
-        frmSetPreferenceSetting.ShowDialog()
+        Using frmSetPreferenceSetting As New frmSetPreference
+            frmSetPreferenceSetting.ShowDialog()
+        End Using
     End Sub
 
     Private Sub mniSetDataTypeGroup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mniSetDataTypeGroup.Click
