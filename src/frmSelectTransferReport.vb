@@ -131,7 +131,7 @@ Public Class frmSelectTransferReport
                 For Each batchShopID As Integer In If(cboFromShop.SelectedIndex = 0, shopID.Skip(1).ToArray(), {shopID(cboFromShop.SelectedIndex)})
                     dtBatch.Merge(clsTransferLogSQL.GetTransferBatchDetailReport(manageConn, fromDate, toDate, batchShopID))
                 Next
-                ShowTable(dtBatch, "BatchID", "CreateBatchDateTime", "FromShopName", "ToShopName", "DataTypeName", "FileName", "ExportDateTime", "LogResultCode")
+                ShowTable(dtBatch, "BatchID", "CreateBatchDateTime", "FromShopName", "ToShopName", "DataTypeName", "FileName", "ExportDateTime", "ImportDateTime", "LogResultCode")
         End Select
     End Sub
 
@@ -202,7 +202,7 @@ Public Class frmSelectTransferReport
         "DataTypeName|Data Type", "TransferDateTime|Transfer Time", "FromProductLevelName|From Shop", "ToProductLevelName|To Shop", "Success|Success",
         "RegionID|Region ID", "SuccessSynchronizeDataFrom|Synchronized", "LastSynchronizeDate|Last Synchronize", "ImportTime|Import Time", "ImportFrom|Import From",
         "ImportTo|Import To", "ImportDetail|Detail", "ExportDate|Export Time", "StaffCode|Staff", "BatchID|Batch", "CreateBatchDateTime|Batch Time",
-        "FromShopName|From Shop", "ToShopName|To Shop", "ExportDateTime|Export Time", "LogResultCode|Result"}
+        "FromShopName|From Shop", "ToShopName|To Shop", "ExportDateTime|Export Time", "LogResultCode|Result", "ImportDateTime|Import Time"}
 
     ''' <summary>The caption of a report column; a data type column keeps its name.</summary>
     Private Shared Function Caption(ByVal columnName As String) As String
