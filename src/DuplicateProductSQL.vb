@@ -161,12 +161,12 @@ Public Class DuplicateProductSQL
     ''' parenthesised list such as "(4, 9)", because it is pasted after IN.
     ''' </summary>
     Public Function UpdateProductComponentForProductSet(ByVal objCnn As MySql.Data.MySqlClient.MySqlConnection, ByVal objTrans As MySql.Data.MySqlClient.MySqlTransaction, ByVal strPGroupID As String) As Integer
-        ' In MySQL, DROP TABLE and CREATE TABLE on ordinary tables commit implicitly, so work
-        ' already done in objTrans is committed at this point.
-        Dim l_strSQL As String = "Drop Table If Exists MatchProductComponentTemp;"
+        ' Temporary tables, so that their DROP and CREATE do not commit the work already done in
+        ' objTrans.
+        Dim l_strSQL As String = "Drop Temporary Table If Exists MatchProductComponentTemp;"
         Me.DBUtil.sqlExecute(l_strSQL, objCnn, objTrans)
 
-        l_strSQL = "Create Table If Not Exists MatchProductComponentTemp (PGroupID int Not Null, OldProductID int Not Null, NewProductID int Not Null); "
+        l_strSQL = "Create Temporary Table If Not Exists MatchProductComponentTemp (PGroupID int Not Null, OldProductID int Not Null, NewProductID int Not Null); "
         Me.DBUtil.sqlExecute(l_strSQL, objCnn, objTrans)
 
         ' The old/new pairs for the given component groups are captured once here, before any
@@ -185,22 +185,22 @@ Public Class DuplicateProductSQL
         Next
 
         ' The helper table is dropped at the end, so it never outlives this call.
-        l_strSQL = "Drop Table If Exists MatchProductComponentTemp;"
+        l_strSQL = "Drop Temporary Table If Exists MatchProductComponentTemp;"
         Me.DBUtil.sqlExecute(l_strSQL, objCnn, objTrans)
     End Function
 
     Public Function CreateMatchProductAndNewProductIDTemp(ByVal objCnn As MySql.Data.MySqlClient.MySqlConnection, ByVal objTrans As MySql.Data.MySqlClient.MySqlTransaction) As Integer
         ' Dropping first makes the mapping start empty even if an earlier run left the table
         ' behind.
-        Dim l_strSQL As String = "Drop Table If Exists MatchProductIDTemp;"
+        Dim l_strSQL As String = "Drop Temporary Table If Exists MatchProductIDTemp;"
         Me.DBUtil.sqlExecute(l_strSQL, objCnn, objTrans)
 
-        l_strSQL = "Create Table If Not Exists MatchProductIDTemp (OldProductID int Not Null, NewProductID int Not Null); "
+        l_strSQL = "Create Temporary Table If Not Exists MatchProductIDTemp (OldProductID int Not Null, NewProductID int Not Null); "
         Me.DBUtil.sqlExecute(l_strSQL, objCnn, objTrans)
     End Function
 
     Public Function DeleteMatchProductAndNewProductIDTemp(ByVal objCnn As MySql.Data.MySqlClient.MySqlConnection, ByVal objTrans As MySql.Data.MySqlClient.MySqlTransaction) As Integer
-        Dim l_strSQL As String = "Drop Table If Exists MatchProductIDTemp;"
+        Dim l_strSQL As String = "Drop Temporary Table If Exists MatchProductIDTemp;"
         Me.DBUtil.sqlExecute(l_strSQL, objCnn, objTrans)
     End Function
 

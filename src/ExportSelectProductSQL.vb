@@ -198,7 +198,7 @@ Public Class ExportSelectProductSQL
     Public Function ClearDataInSelectProductCodeTemp(ByVal objCnn As MySqlConnection) As Integer
         Dim strSql As String
 
-        strSql = "Delete From SelectedProductCode" & Global.pRoMiSe_ManageData.GlobalVariable.LoginComputerID & ";"
+        strSql = "Delete From SelectedProductShop" & Global.pRoMiSe_ManageData.GlobalVariable.LoginComputerID & ";"
         DBUtil.sqlExecute(strSql, objCnn)
 
         strSql = "Delete From SelectedProductCode" & Global.pRoMiSe_ManageData.GlobalVariable.LoginComputerID & ";"
@@ -216,6 +216,7 @@ Public Class ExportSelectProductSQL
                 strValue = strValue & "(" & selShopID(mCount) & ", " & mCount & "), "
             End If
         Next mCount
+        If strValue = "" Then Exit Function
         strValue = Mid(strValue, 1, Len(strValue) - 2)
 
         strSql = "Insert INTO SelectedProductShop" & _

@@ -375,7 +375,7 @@ Public Class ListImportExportFileInFolderAndImportDetailMySQL
 
         ' Receiving shops are limited to the current region. The import rows were filtered by
         ' the sending region when they were loaded. LogDay is the DayTable ID that matches the
-        ' day of month of the log time.
+        ' day of month of the log time; a shop with no import of a type keeps a row without one.
         sSQL = "Select pr.RegionID, pr.RegionName, pl.ProductLevelID, pl.ProductLevelName, tdt.DataType, " _
             & " dt.ID as LogDay, tdd.* From ProductRegion pr " _
             & "INNER JOIN ProductLevel pl ON pr.ProductLevelID = pl.ProductLevelID " _
@@ -383,7 +383,7 @@ Public Class ListImportExportFileInFolderAndImportDetailMySQL
             & " pl.ProductLevelID <> 0 AND tdt.DataType <> 0  " _
             & "LEFT OUTER JOIN TransferLogImportDetailTemp" & GlobalVariable.LoginComputerID & " tdd  ON " _
             & " tdt.DataType = tdd.DataType AND pl.ProductLevelID = tdd.ToProductLevelID " _
-            & " RIGHT OUTER JOIN DayTable dt ON DayOfMonth(tdd.LogDateTime) = dt.ID " _
+            & " LEFT OUTER JOIN DayTable dt ON DayOfMonth(tdd.LogDateTime) = dt.ID " _
             & "Where pl.Deleted = 0 AND (pl.IsShop = 1 OR pl.IsInv = 1) " _
             & " AND pr.RegionID = " & currentRegionID _
             & " Order by LogDay, pr.RegionName, pl.ProductLevelName, tdt.DataType "
@@ -395,8 +395,8 @@ Public Class ListImportExportFileInFolderAndImportDetailMySQL
     Public Function InsertDataIntoImportDetailReportTempTableByDate(ByVal objCnn As MySql.Data.MySqlClient.MySqlConnection, ByVal viewDate As Date, _
                                                                     ByVal currentRegionID As Integer) As Integer
         Dim sSQL As String
-        ' Both bounds are inclusive. Rows stamped exactly one day after viewDate are included.
-        ' Senders in the current region are excluded.
+        ' The day runs from viewDate up to, but not including, the midnight after it. Senders in
+        ' the current region are excluded.
         Dim toFormDateTime As String = pRoMiSeUtil.pRoMiSeUtil.FormatDateTimeForMySQL(viewDate)
         Dim toDateDateTime As String = pRoMiSeUtil.pRoMiSeUtil.FormatDateTimeForMySQL(viewDate.AddDays(1))
 
@@ -408,7 +408,7 @@ Public Class ListImportExportFileInFolderAndImportDetailMySQL
                 & " Where tl.GroupType = " & EnumTransferDataGroupType.ImportShopDataGroup _
                 & " AND tl.ResultCode = 2 AND " _
                 & " tl.LogDateTime >= " & toFormDateTime _
-                & " AND  tl.LogDateTime <= " & toDateDateTime _
+                & " AND  tl.LogDateTime < " & toDateDateTime _
                 & " AND pr.ProductLevelID = tl.FromShopID AND " _
                 & " pr.RegionID <> " & currentRegionID
 

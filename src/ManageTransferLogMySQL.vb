@@ -77,7 +77,7 @@ Public Class ManageTransferLogMySQL
         Dim strSQL As String = "Delete From TransferDataLog Where LogID = " & logID & " AND GroupType = " & groupType & " AND " & _
                                "DataType = " & dataTypeID & " AND  FromShopID = " & fromShopID
 
-        DBUtil.sqlExecute(strSQL, objCnn)
+        Return DBUtil.sqlExecute(strSQL, objCnn)
     End Function
 #End Region
 

@@ -65,9 +65,10 @@ Module NotifyIconAndContextModule
     End Sub
 
     Private Sub mniExportData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mniExportData.Click
-        Dim frmExportWizz As New frmExportDataWizzard(frmExportDataWizzard.ExportDataWizzardFormType.ExportDataWizzard)
-        ' Modal, so the tray menu is blocked until the wizard closes.
-        frmExportWizz.ShowDialog()
+        Using frmExportWizz As New frmExportDataWizzard(frmExportDataWizzard.ExportDataWizzardFormType.ExportDataWizzard)
+            ' Modal, so the tray menu is blocked until the wizard closes.
+            frmExportWizz.ShowDialog()
+        End Using
     End Sub
 
     Private Sub mniImportData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mniImportData.Click

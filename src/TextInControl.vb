@@ -44,7 +44,7 @@ Module TextInControl
         Dim strProgramLanguageFolder As String
         strProgramLanguageFolder = xmlProfile.GetValue("ManageDataSetting", "ManageDataLanguageFolder", "")
         ' With no folder under ManageDataSetting, the FrontDataSetting folder is used and then
-        ' stored under ManageDataSetting. Later runs therefore take the Else branch below.
+        ' stored under ManageDataSetting, where later runs find it.
         If strProgramLanguageFolder = "" Then
             booLoadLanguageFromManageData = False
             strProgramLanguageFolder = xmlProfile.GetValue("FrontDataSetting", "ProgramLanguageFolder", "")
@@ -58,8 +58,6 @@ Module TextInControl
 
         If Not booLoadLanguageFromManageData Then
             Call xmlProfile.SetValue("ManageDataSetting", "ManageDataLanguageFolder", strProgramLanguageFolder)
-        Else
-            strProgramLanguageFolder = System.Environment.CurrentDirectory + System.IO.Path.DirectorySeparatorChar
         End If
 
 

@@ -16,28 +16,30 @@ Module TransferImportExportModule
         End If
 
         bolImportDataWorking = True
-        If Not grbDisplay Is Nothing Then
-            grbDisplay.Visible = True
-        End If
-        If clsImportExportData.ImportDataFromReceiveFolder(-1, _
-                                   lblDisplay, _
-                                  pgbDisplay, _
-                                  fromCommand) = False Then
-            DisplayNotifyBallonMessage(langManageData.GetLanguageText(3, _
-                                                                      94, _
-                                                                      "Import Data Is Not Complete. Please Check Error Log."), _
-                                                                      NotifyIconEx.NotifyIconEx.NotifyInfoFlags.Error, _
-                                                                      500)
-        Else
-            DisplayNotifyBallonMessage(langManageData.GetLanguageText(3, _
-                                                                      95, _
-                                                                      "Import Data Success."), _
-                                                                      NotifyIconEx.NotifyIconEx.NotifyInfoFlags.Info, _
-                                                                      500)
-        End If
-        ' The flag is cleared only when the import returns normally. An exception leaves it set,
-        ' and every later import call exits at once.
-        bolImportDataWorking = False
+        Try
+            If Not grbDisplay Is Nothing Then
+                grbDisplay.Visible = True
+            End If
+            If clsImportExportData.ImportDataFromReceiveFolder(-1, _
+                                       lblDisplay, _
+                                      pgbDisplay, _
+                                      fromCommand) = False Then
+                DisplayNotifyBallonMessage(langManageData.GetLanguageText(3, _
+                                                                          94, _
+                                                                          "Import Data Is Not Complete. Please Check Error Log."), _
+                                                                          NotifyIconEx.NotifyIconEx.NotifyInfoFlags.Error, _
+                                                                          500)
+            Else
+                DisplayNotifyBallonMessage(langManageData.GetLanguageText(3, _
+                                                                          95, _
+                                                                          "Import Data Success."), _
+                                                                          NotifyIconEx.NotifyIconEx.NotifyInfoFlags.Info, _
+                                                                          500)
+            End If
+        Finally
+            ' Cleared also when the import throws, so that later imports still run.
+            bolImportDataWorking = False
+        End Try
 
         ' Backup files are moved whether the import succeeded or failed.
         clsImportExportData.MoveBAKFileFromSendReceiveToBackupFolder(strManageDataDirectory)
@@ -56,28 +58,31 @@ Module TransferImportExportModule
         End If
 
         bolImportDataWorking = True
-        If Not grbDisplay Is Nothing Then
-            grbDisplay.Visible = True
-        End If
-        ' Centralize mode imports for each branch, using the IPAddress and DBName connection
-        ' settings.
-        If clsImportExportData.ImportDataFromSendFolderCentralizeMode(-1, _
-                                   lblDisplay, _
-                                  pgbDisplay, _
-                                  fromCommand, IPAddress, DBName) = False Then
-            DisplayNotifyBallonMessage(langManageData.GetLanguageText(3, _
-                                                                      96, _
-                                                                      "Import Data To Each Branch Is Not Complete. Please Check Error Log."), _
-                                                                      NotifyIconEx.NotifyIconEx.NotifyInfoFlags.Error, _
-                                                                      500)
-        Else
-            DisplayNotifyBallonMessage(langManageData.GetLanguageText(3, _
-                                                                      97, _
-                                                                      "Import Data To Each Branch Success."), _
-                                                                      NotifyIconEx.NotifyIconEx.NotifyInfoFlags.Info, _
-                                                                      500)
-        End If
-        bolImportDataWorking = False
+        Try
+            If Not grbDisplay Is Nothing Then
+                grbDisplay.Visible = True
+            End If
+            ' Centralize mode imports for each branch, using the IPAddress and DBName connection
+            ' settings.
+            If clsImportExportData.ImportDataFromSendFolderCentralizeMode(-1, _
+                                       lblDisplay, _
+                                      pgbDisplay, _
+                                      fromCommand, IPAddress, DBName) = False Then
+                DisplayNotifyBallonMessage(langManageData.GetLanguageText(3, _
+                                                                          96, _
+                                                                          "Import Data To Each Branch Is Not Complete. Please Check Error Log."), _
+                                                                          NotifyIconEx.NotifyIconEx.NotifyInfoFlags.Error, _
+                                                                          500)
+            Else
+                DisplayNotifyBallonMessage(langManageData.GetLanguageText(3, _
+                                                                          97, _
+                                                                          "Import Data To Each Branch Success."), _
+                                                                          NotifyIconEx.NotifyIconEx.NotifyInfoFlags.Info, _
+                                                                          500)
+            End If
+        Finally
+            bolImportDataWorking = False
+        End Try
 
         clsImportExportData.MoveBAKFileFromSendReceiveToBackupFolder(strManageDataDirectory)
 

@@ -309,66 +309,68 @@ Public Class frmExportDataSelectedProduct
             MessageBox.Show(strShowProgress, "Other Export Data Process Running.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Else
             GlobalVariable.bolExportDataWorking = True
-            pnlTransferDataProgress.Visible = True
-            pnlTransferDataProgress.BringToFront()
-            SetDisplayProgress(lblDataProgress, pgbDataProgress, TextInControl.strTextPrepareDataForExport, 0)
+            Try
+                pnlTransferDataProgress.Visible = True
+                pnlTransferDataProgress.BringToFront()
+                SetDisplayProgress(lblDataProgress, pgbDataProgress, TextInControl.strTextPrepareDataForExport, 0)
 
-            '1. Prepare information
-            strShowProgress = GlobalVariable.LoginRegionID
+                '1. Prepare information
+                strShowProgress = GlobalVariable.LoginRegionID
 
-            dtShopInSelectedRegion = GlobalVariable.clsListRegion.ListShopNameInRegion(GlobalVariable.manageConn, strShowProgress)
-            selectedRegion = ""
-            For index As Integer = 0 To lvwExportRegionSummary.Items.Count - 1
-                selectedRegion = selectedRegion + lvwExportRegionSummary.Items(index).SubItems(POSITION_REGIONID).Text + ", "
-            Next
-            If selectedRegion <> "" Then
-                selectedRegion = Mid(selectedRegion, 1, Len(selectedRegion) - 2)
-                dtSelectedRegion = GlobalVariable.clsListRegion.ListShopNameInRegion(GlobalVariable.manageConn, selectedRegion)
-            Else
-                dtSelectedRegion = New DataTable
-            End If
+                dtShopInSelectedRegion = GlobalVariable.clsListRegion.ListShopNameInRegion(GlobalVariable.manageConn, strShowProgress)
+                selectedRegion = ""
+                For index As Integer = 0 To lvwExportRegionSummary.Items.Count - 1
+                    selectedRegion = selectedRegion + lvwExportRegionSummary.Items(index).SubItems(POSITION_REGIONID).Text + ", "
+                Next
+                If selectedRegion <> "" Then
+                    selectedRegion = Mid(selectedRegion, 1, Len(selectedRegion) - 2)
+                    dtSelectedRegion = GlobalVariable.clsListRegion.ListShopNameInRegion(GlobalVariable.manageConn, selectedRegion)
+                Else
+                    dtSelectedRegion = New DataTable
+                End If
 
-            ' Maximum is login-region shops times target shops, e.g. 2 × 5 = 10, while the loop
-            ' below advances the value once per target shop.
-            totalProgress = dtShopInSelectedRegion.Rows.Count * dtSelectedRegion.Rows.Count
-            ' A maximum of zero is raised to 1.
-            If totalProgress = 0 Then : totalProgress = 1 : End If
-            pgbDataProgress.Maximum = totalProgress
+                ' Maximum is the number of target shops, as the loop below advances the value once
+                ' per target shop.
+                totalProgress = dtSelectedRegion.Rows.Count
+                ' A maximum of zero is raised to 1.
+                If totalProgress = 0 Then : totalProgress = 1 : End If
+                pgbDataProgress.Maximum = totalProgress
 
-            If dtShopInSelectedRegion.Rows.Count > 0 Then
-                ' The first login-region shop is the source level passed to the batch and to every
-                ' export call. It is -1 when the region has no shop.
-                reachProductLevel = dtShopInSelectedRegion.Rows(0).Item("ProductLevelID")
-            Else
-                reachProductLevel = -1
-            End If
+                If dtShopInSelectedRegion.Rows.Count > 0 Then
+                    ' The first login-region shop is the source level passed to the batch and to every
+                    ' export call. It is -1 when the region has no shop.
+                    reachProductLevel = dtShopInSelectedRegion.Rows(0).Item("ProductLevelID")
+                Else
+                    reachProductLevel = -1
+                End If
 
-            If GlobalVariable.isCentralizeMode Then
-                ' A batch detail is created only in centralize mode; otherwise -1 is passed to
-                ' each export.
-                batchDetailID = GlobalVariable.clsImportExportData.CreateNewBatchDetailForExportData(GlobalVariable.manageConn, reachProductLevel)
-            Else
-                batchDetailID = -1
-            End If
+                If GlobalVariable.isCentralizeMode Then
+                    ' A batch detail is created only in centralize mode; otherwise -1 is passed to
+                    ' each export.
+                    batchDetailID = GlobalVariable.clsImportExportData.CreateNewBatchDetailForExportData(GlobalVariable.manageConn, reachProductLevel)
+                Else
+                    batchDetailID = -1
+                End If
 
-            '2. Process export
-            For ProductLevelIndex = 0 To dtSelectedRegion.Rows.Count - 1
-                lblDataProgress.Text = "Export Data "
-                lblDataProgress.Refresh()
-                currentProgress = currentProgress + 1
-                pgbDataProgress.Value = currentProgress
-                pgbDataProgress.Refresh()
-                strShowProgress = ReturnExportDataStringForProgressbar(24, dtSelectedRegion.Rows(ProductLevelIndex).Item("ProductLevelName"))
-                SetDisplayProgress(lblDataProgress, pgbDataProgress, strShowProgress, currentProgress)
-                ' The string from the temp-table lookup is passed as is to the export for this
-                ' target shop.
-                sqlStr2 = clsExportProductSQL.ListGroupOfProductIDFromExportSelectProductDataTemp(GlobalVariable.manageConn, dtSelectedRegion.Rows(ProductLevelIndex).Item("ProductLevelID"))
-                GlobalVariable.clsImportExportData.ExportSelectProductDataToSendFolder(GlobalVariable.manageConn, dtSelectedRegion.Rows(ProductLevelIndex).Item("RegionID"), reachProductLevel, dtSelectedRegion.Rows(ProductLevelIndex).Item("ProductLevelID"), sqlStr2, GlobalVariable.LoginStaffID, batchDetailID)
-            Next
-
-            ' Cleared before closing so another export can start.
-            GlobalVariable.bolExportDataWorking = False
-            pnlTransferDataProgress.Visible = False
+                '2. Process export
+                For ProductLevelIndex = 0 To dtSelectedRegion.Rows.Count - 1
+                    lblDataProgress.Text = "Export Data "
+                    lblDataProgress.Refresh()
+                    currentProgress = currentProgress + 1
+                    pgbDataProgress.Value = currentProgress
+                    pgbDataProgress.Refresh()
+                    strShowProgress = ReturnExportDataStringForProgressbar(24, dtSelectedRegion.Rows(ProductLevelIndex).Item("ProductLevelName"))
+                    SetDisplayProgress(lblDataProgress, pgbDataProgress, strShowProgress, currentProgress)
+                    ' The string from the temp-table lookup is passed as is to the export for this
+                    ' target shop.
+                    sqlStr2 = clsExportProductSQL.ListGroupOfProductIDFromExportSelectProductDataTemp(GlobalVariable.manageConn, dtSelectedRegion.Rows(ProductLevelIndex).Item("ProductLevelID"))
+                    GlobalVariable.clsImportExportData.ExportSelectProductDataToSendFolder(GlobalVariable.manageConn, dtSelectedRegion.Rows(ProductLevelIndex).Item("RegionID"), reachProductLevel, dtSelectedRegion.Rows(ProductLevelIndex).Item("ProductLevelID"), sqlStr2, GlobalVariable.LoginStaffID, batchDetailID)
+                Next
+            Finally
+                ' Cleared, also after an error, so another export can start.
+                GlobalVariable.bolExportDataWorking = False
+                pnlTransferDataProgress.Visible = False
+            End Try
             DisplayNotifyBallonMessage("Export Data Success.", NotifyIconEx.NotifyIconEx.NotifyInfoFlags.Info, 500)
             Me.Close()
         End If
@@ -403,6 +405,8 @@ Public Class frmExportDataSelectedProduct
         regionName = ""
         dt = GlobalVariable.clsListRegion.ListShopNameNotInCurrentRegion(GlobalVariable.manageConn, GlobalVariable.LoginRegionID)
         lvwExportRegion.Items.Clear()
+        ' With no other region there is nothing to list.
+        If dt.Rows.Count = 0 Then Exit Sub
 
         ' The loop runs one step past the last row, and that extra pass only flushes the region
         ' still being collected. Rows are grouped by consecutive RegionID, so they must arrive

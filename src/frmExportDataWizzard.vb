@@ -211,101 +211,102 @@ Public Class frmExportDataWizzard
         Else
             GlobalVariable.bolExportDataWorking = True
         End If
+        Try
+            loadDateFromText = ""
+            loadDateToText = ""
+            ' The progress panel is brought in front of the page group boxes, which share its area.
+            Me.pnlTransferDataProgress.Visible = True
+            Me.pnlTransferDataProgress.BringToFront()
+            TransferImportExportModule.SetDisplayProgress(Me.lblDataProgress, Me.pgbDataProgress, TextInControl.strTextPrepareDataForExport, 0)
 
-        loadDateFromText = ""
-        loadDateToText = ""
-        ' The progress panel is brought in front of the page group boxes, which share its area.
-        Me.pnlTransferDataProgress.Visible = True
-        Me.pnlTransferDataProgress.BringToFront()
-        TransferImportExportModule.SetDisplayProgress(Me.lblDataProgress, Me.pgbDataProgress, TextInControl.strTextPrepareDataForExport, 0)
-
-        If GlobalVariable.userExportMode = ExportMode.Advance Then
-            'Advance Mode
-            '=========================================================================================================
-            If Me.optExportDataSelectDate.Checked Then
-                If Me.dtpExportDateFrom.Value > Me.dtpExportDateTo.Value Then
-                    loadDateFrom = Me.dtpExportDateTo.Value
-                    loadDateFromText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(loadDateFrom.Date)
-                    loadDateTo = Me.dtpExportDateFrom.Value.AddDays(1)
-                    loadDateToText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(loadDateTo.Date)
+            If GlobalVariable.userExportMode = ExportMode.Advance Then
+                'Advance Mode
+                '=========================================================================================================
+                If Me.optExportDataSelectDate.Checked Then
+                    If Me.dtpExportDateFrom.Value > Me.dtpExportDateTo.Value Then
+                        loadDateFrom = Me.dtpExportDateTo.Value
+                        loadDateFromText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(loadDateFrom.Date)
+                        loadDateTo = Me.dtpExportDateFrom.Value.AddDays(1)
+                        loadDateToText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(loadDateTo.Date)
+                    Else
+                        loadDateFrom = Me.dtpExportDateFrom.Value
+                        loadDateFromText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(loadDateFrom.Date)
+                        loadDateTo = Me.dtpExportDateTo.Value.AddDays(1)
+                        loadDateToText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(loadDateTo.Date)
+                    End If
                 Else
-                    loadDateFrom = Me.dtpExportDateFrom.Value
-                    loadDateFromText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(loadDateFrom.Date)
-                    loadDateTo = Me.dtpExportDateTo.Value.AddDays(1)
-                    loadDateToText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(loadDateTo.Date)
-                End If
-            Else
-                If Me.optExportDataFromLastestDate.Checked Then
-                    loadDateFromText = ""
-                    loadDateToText = ""
-                Else
-                    If Me.optExportDataAll.Checked Then
-                        loadDateFromText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddYears(-20))
-                        loadDateToText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddDays(1))
+                    If Me.optExportDataFromLastestDate.Checked Then
+                        loadDateFromText = ""
+                        loadDateToText = ""
+                    Else
+                        If Me.optExportDataAll.Checked Then
+                            loadDateFromText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddYears(-20))
+                            loadDateToText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddDays(1))
+                        End If
                     End If
                 End If
             End If
-        End If
 
-        strTempQuery = CStr(GlobalVariable.LoginRegionID)
-        datShopInRegionTable = GlobalVariable.clsListRegion.ListShopNameInRegion(GlobalVariable.manageConn, strTempQuery)
+            strTempQuery = CStr(GlobalVariable.LoginRegionID)
+            datShopInRegionTable = GlobalVariable.clsListRegion.ListShopNameInRegion(GlobalVariable.manageConn, strTempQuery)
 
-        strTempRegion = ""
-        For currentRegionIndex = 0 To Me.lvwExportRegionSummary.Items.Count - 1
-            strTempRegion = strTempRegion & Me.lvwExportRegionSummary.Items(currentRegionIndex).SubItems.Item(Me.POSITION_REGIONID).Text & ", "
-        Next
-        If strTempRegion <> "" Then
-            strTempRegion = Mid$(strTempRegion, 1, Len(strTempRegion) - 2)
-            datRegionTable = GlobalVariable.clsListRegion.ListShopNameInRegion(GlobalVariable.manageConn, strTempRegion)
-        Else
-            datRegionTable = New DataTable
-        End If
-        'Effect of Region
-        m = datShopInRegionTable.Rows.Count * datRegionTable.Rows.Count
-        If m = 0 Then
-            m = 1
-        End If
-        Me.pgbDataProgress.Maximum = m
-
-        'Make Select Data Type ExportDataTypeIndex Array
-        '================================================================================================
-        ReDim dataTypeExportIndex(-1)
-        For currentDataIndex = 0 To Me.lvwExportDataSummary.Items.Count - 1
-            ReDim Preserve dataTypeExportIndex(currentDataIndex)
-            dataTypeExportIndex(currentDataIndex) = CInt(Me.lvwExportDataSummary.Items(currentDataIndex).SubItems.Item(Me.POSITION_DATATYPEID).Text)
-        Next
-        '================================================================================================
-
-        bolNormalExportSuccess = True
-
-        For i = 0 To datShopInRegionTable.Rows.Count - 1
-
-            If GlobalVariable.isCentralizeMode Then
-                batchDetailID = GlobalVariable.clsImportExportData.CreateNewBatchDetailForExportData(GlobalVariable.manageConn, CInt(datShopInRegionTable.Rows(i)("ProductLevelID")))
-            Else
-                batchDetailID = -1
-            End If
-
-            For j = 0 To datRegionTable.Rows.Count - 1
-
-                Me.lblDataProgress.Text = GlobalVariable.langManageData.GetLanguageText(3, 39, "Export Data ")
-                Me.lblDataProgress.Refresh()
-                currentProgress = currentProgress + 1
-                Me.pgbDataProgress.Value = currentProgress
-                Me.pgbDataProgress.Refresh()
-
-                ' -1 is given in place of a data type because every selected type goes in the same
-                ' call.
-                strProgressString = TransferImportExportModule.ReturnExportDataStringForProgressbar(-1, CStr(datRegionTable.Rows(j)("ProductLevelName")))
-                TransferImportExportModule.SetDisplayProgress(Me.lblDataProgress, Me.pgbDataProgress, strProgressString, currentProgress)
-                If GlobalVariable.clsImportExportData.ExportDataToSendFolder(dataTypeExportIndex, GlobalVariable.manageConn, CInt(datRegionTable.Rows(j)("RegionID")), CInt(datShopInRegionTable.Rows(i)("ProductLevelID")), CInt(datRegionTable.Rows(j)("ProductLevelID")), loadDateFromText, loadDateToText, GlobalVariable.LoginStaffID, batchDetailID, ProgramCommandData.Normal) = False Then
-                    bolNormalExportSuccess = False
-                End If
+            strTempRegion = ""
+            For currentRegionIndex = 0 To Me.lvwExportRegionSummary.Items.Count - 1
+                strTempRegion = strTempRegion & Me.lvwExportRegionSummary.Items(currentRegionIndex).SubItems.Item(Me.POSITION_REGIONID).Text & ", "
             Next
-        Next
+            If strTempRegion <> "" Then
+                strTempRegion = Mid$(strTempRegion, 1, Len(strTempRegion) - 2)
+                datRegionTable = GlobalVariable.clsListRegion.ListShopNameInRegion(GlobalVariable.manageConn, strTempRegion)
+            Else
+                datRegionTable = New DataTable
+            End If
+            'Effect of Region
+            m = datShopInRegionTable.Rows.Count * datRegionTable.Rows.Count
+            If m = 0 Then
+                m = 1
+            End If
+            Me.pgbDataProgress.Maximum = m
 
-        GlobalVariable.bolExportDataWorking = False
-        Me.pnlTransferDataProgress.Visible = False
+            'Make Select Data Type ExportDataTypeIndex Array
+            '================================================================================================
+            ReDim dataTypeExportIndex(-1)
+            For currentDataIndex = 0 To Me.lvwExportDataSummary.Items.Count - 1
+                ReDim Preserve dataTypeExportIndex(currentDataIndex)
+                dataTypeExportIndex(currentDataIndex) = CInt(Me.lvwExportDataSummary.Items(currentDataIndex).SubItems.Item(Me.POSITION_DATATYPEID).Text)
+            Next
+            '================================================================================================
+
+            bolNormalExportSuccess = True
+
+            For i = 0 To datShopInRegionTable.Rows.Count - 1
+
+                If GlobalVariable.isCentralizeMode Then
+                    batchDetailID = GlobalVariable.clsImportExportData.CreateNewBatchDetailForExportData(GlobalVariable.manageConn, CInt(datShopInRegionTable.Rows(i)("ProductLevelID")))
+                Else
+                    batchDetailID = -1
+                End If
+
+                For j = 0 To datRegionTable.Rows.Count - 1
+
+                    Me.lblDataProgress.Text = GlobalVariable.langManageData.GetLanguageText(3, 39, "Export Data ")
+                    Me.lblDataProgress.Refresh()
+                    currentProgress = currentProgress + 1
+                    Me.pgbDataProgress.Value = currentProgress
+                    Me.pgbDataProgress.Refresh()
+
+                    ' -1 is given in place of a data type because every selected type goes in the same
+                    ' call.
+                    strProgressString = TransferImportExportModule.ReturnExportDataStringForProgressbar(-1, CStr(datRegionTable.Rows(j)("ProductLevelName")))
+                    TransferImportExportModule.SetDisplayProgress(Me.lblDataProgress, Me.pgbDataProgress, strProgressString, currentProgress)
+                    If GlobalVariable.clsImportExportData.ExportDataToSendFolder(dataTypeExportIndex, GlobalVariable.manageConn, CInt(datRegionTable.Rows(j)("RegionID")), CInt(datShopInRegionTable.Rows(i)("ProductLevelID")), CInt(datRegionTable.Rows(j)("ProductLevelID")), loadDateFromText, loadDateToText, GlobalVariable.LoginStaffID, batchDetailID, ProgramCommandData.Normal) = False Then
+                        bolNormalExportSuccess = False
+                    End If
+                Next
+            Next
+        Finally
+            GlobalVariable.bolExportDataWorking = False
+            Me.pnlTransferDataProgress.Visible = False
+        End Try
         If bolNormalExportSuccess = False Then
             NotifyIconAndContextModule.DisplayNotifyBallonMessage(GlobalVariable.langManageData.GetLanguageText(3, 37, "Export Data Is Not Success. Please Check Error Log."), NotifyIconEx.NotifyIconEx.NotifyInfoFlags.Error, 500)
         Else
@@ -340,145 +341,146 @@ Public Class frmExportDataWizzard
         Else
             GlobalVariable.bolExportDataWorking = True
         End If
+        Try
+            loadDateFromText = ""
+            loadDateToText = ""
+            Me.pnlTransferDataProgress.Visible = True
+            Me.pnlTransferDataProgress.BringToFront()
+            TransferImportExportModule.SetDisplayProgress(Me.lblDataProgress, Me.pgbDataProgress, TextInControl.strTextPrepareDataForExport, 0)
 
-        loadDateFromText = ""
-        loadDateToText = ""
-        Me.pnlTransferDataProgress.Visible = True
-        Me.pnlTransferDataProgress.BringToFront()
-        TransferImportExportModule.SetDisplayProgress(Me.lblDataProgress, Me.pgbDataProgress, TextInControl.strTextPrepareDataForExport, 0)
-
-        If GlobalVariable.userExportMode = ExportMode.Advance Then
-            'Advance Mode
-            '=========================================================================================================
-            If Me.optExportDataSelectDate.Checked Then
-                ' Reversed picks are swapped, so From is always the earlier day. The upper bound
-                ' is the midnight after the later day. For example, picking 5 Mar then 3 Mar gives
-                ' a From of 3 Mar and a To of 6 Mar.
-                If Me.dtpExportDateFrom.Value > Me.dtpExportDateTo.Value Then
-                    loadDateFrom = Me.dtpExportDateTo.Value
-                    loadDateFromText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(loadDateFrom.Date)
-                    loadDateTo = Me.dtpExportDateFrom.Value.AddDays(1)
-                    loadDateToText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(loadDateTo.Date)
+            If GlobalVariable.userExportMode = ExportMode.Advance Then
+                'Advance Mode
+                '=========================================================================================================
+                If Me.optExportDataSelectDate.Checked Then
+                    ' Reversed picks are swapped, so From is always the earlier day. The upper bound
+                    ' is the midnight after the later day. For example, picking 5 Mar then 3 Mar gives
+                    ' a From of 3 Mar and a To of 6 Mar.
+                    If Me.dtpExportDateFrom.Value > Me.dtpExportDateTo.Value Then
+                        loadDateFrom = Me.dtpExportDateTo.Value
+                        loadDateFromText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(loadDateFrom.Date)
+                        loadDateTo = Me.dtpExportDateFrom.Value.AddDays(1)
+                        loadDateToText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(loadDateTo.Date)
+                    Else
+                        loadDateFrom = Me.dtpExportDateFrom.Value
+                        loadDateFromText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(loadDateFrom.Date)
+                        loadDateTo = Me.dtpExportDateTo.Value.AddDays(1)
+                        loadDateToText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(loadDateTo.Date)
+                    End If
                 Else
-                    loadDateFrom = Me.dtpExportDateFrom.Value
-                    loadDateFromText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(loadDateFrom.Date)
-                    loadDateTo = Me.dtpExportDateTo.Value.AddDays(1)
-                    loadDateToText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(loadDateTo.Date)
-                End If
-            Else
-                If Me.optExportDataFromLastestDate.Checked Then
-                    ' Both bounds stay empty for this option. The same empty values are passed for
-                    ' the data types listed with empty bounds in Normal mode.
-                    loadDateFromText = ""
-                    loadDateToText = ""
-                Else
-                    If Me.optExportDataAll.Checked Then
-                        ' "All data" is taken as 20 years back from now up to tomorrow, so
-                        ' anything older than 20 years is not included.
-                        loadDateFromText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddYears(-20))
-                        loadDateToText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddDays(1))
+                    If Me.optExportDataFromLastestDate.Checked Then
+                        ' Both bounds stay empty for this option. The same empty values are passed for
+                        ' the data types listed with empty bounds in Normal mode.
+                        loadDateFromText = ""
+                        loadDateToText = ""
+                    Else
+                        If Me.optExportDataAll.Checked Then
+                            ' "All data" is taken as 20 years back from now up to tomorrow, so
+                            ' anything older than 20 years is not included.
+                            loadDateFromText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddYears(-20))
+                            loadDateToText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddDays(1))
+                        End If
                     End If
                 End If
             End If
-        End If
 
-        ' The source shops are those in the login region. Each row's ProductLevelID is the sending
-        ' shop, and the shops of the picked regions are the targets.
-        strTempQuery = CStr(GlobalVariable.LoginRegionID)
-        datShopInRegionTable = GlobalVariable.clsListRegion.ListShopNameInRegion(GlobalVariable.manageConn, strTempQuery)
+            ' The source shops are those in the login region. Each row's ProductLevelID is the sending
+            ' shop, and the shops of the picked regions are the targets.
+            strTempQuery = CStr(GlobalVariable.LoginRegionID)
+            datShopInRegionTable = GlobalVariable.clsListRegion.ListShopNameInRegion(GlobalVariable.manageConn, strTempQuery)
 
-        strTempRegion = ""
-        For currentRegionIndex = 0 To Me.lvwExportRegionSummary.Items.Count - 1
-            strTempRegion = strTempRegion & Me.lvwExportRegionSummary.Items(currentRegionIndex).SubItems.Item(Me.POSITION_REGIONID).Text & ", "
-        Next
-        If strTempRegion <> "" Then
-            ' Turns the collected IDs into a comma list with the trailing ", " removed. For
-            ' example, "3, 7, " becomes "3, 7". With no region picked, an empty table is used
-            ' instead, and the inner loop never runs.
-            strTempRegion = Mid$(strTempRegion, 1, Len(strTempRegion) - 2)
-            datRegionTable = GlobalVariable.clsListRegion.ListShopNameInRegion(GlobalVariable.manageConn, strTempRegion)
-        Else
-            datRegionTable = New DataTable
-        End If
-
-        'Effect of Region
-        m = Me.lvwExportDataSummary.Items.Count * datShopInRegionTable.Rows.Count * datRegionTable.Rows.Count
-        If m = 0 Then
-            m = 1
-        End If
-        Me.pgbDataProgress.Maximum = m
-
-        bolNormalExportSuccess = True
-
-        For i = 0 To datShopInRegionTable.Rows.Count - 1
-
-            ' In centralize mode each source shop gets one batch, shared by all of its data types
-            ' and targets. Otherwise -1 is passed.
-            If GlobalVariable.isCentralizeMode Then
-                batchDetailID = GlobalVariable.clsImportExportData.CreateNewBatchDetailForExportData(GlobalVariable.manageConn, CInt(datShopInRegionTable.Rows(i)("ProductLevelID")))
+            strTempRegion = ""
+            For currentRegionIndex = 0 To Me.lvwExportRegionSummary.Items.Count - 1
+                strTempRegion = strTempRegion & Me.lvwExportRegionSummary.Items(currentRegionIndex).SubItems.Item(Me.POSITION_REGIONID).Text & ", "
+            Next
+            If strTempRegion <> "" Then
+                ' Turns the collected IDs into a comma list with the trailing ", " removed. For
+                ' example, "3, 7, " becomes "3, 7". With no region picked, an empty table is used
+                ' instead, and the inner loop never runs.
+                strTempRegion = Mid$(strTempRegion, 1, Len(strTempRegion) - 2)
+                datRegionTable = GlobalVariable.clsListRegion.ListShopNameInRegion(GlobalVariable.manageConn, strTempRegion)
             Else
-                batchDetailID = -1
+                datRegionTable = New DataTable
             End If
 
-            For currentDataIndex = 0 To Me.lvwExportDataSummary.Items.Count - 1
+            'Effect of Region
+            m = Me.lvwExportDataSummary.Items.Count * datShopInRegionTable.Rows.Count * datRegionTable.Rows.Count
+            If m = 0 Then
+                m = 1
+            End If
+            Me.pgbDataProgress.Maximum = m
 
-                If GlobalVariable.userExportMode = ExportMode.Normal Then
-                    'Import Mode Is  Normal, Override All Loaddate setting to make export system export data since begin of program.
-                    strExportDataType = Me.lvwExportDataSummary.Items(currentDataIndex).SubItems.Item(Me.POSITION_DATATYPEID).Text
-                    ' In Normal mode the time page is skipped, so each data type gets its own date
-                    ' range here. This overrides anything set above. Most types get the 20-year
-                    ' range. Types in the second list get empty bounds. Type 4 depends on the
-                    ' program type, and unknown IDs fall to the 20-year range.
-                    Select Case strExportDataType
-                        Case "1", "2", "3", "10", "11", "13", "15", "16", "17", "18", "20", "23", "22"
-                            loadDateFromText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddYears(-20))
-                            loadDateToText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddDays(1))
+            bolNormalExportSuccess = True
 
-                        Case "4"
-                            'Centralize Even Smallest Unit Export Smallest Data, And Send To Send Folder
-                            Select Case GlobalVariable.programType
-                                Case ProgramFor.HeadQuarter
-                                    loadDateFromText = ""
-                                    loadDateToText = ""
-                                Case ProgramFor.Branch
-                                    loadDateFromText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddYears(-20))
-                                    loadDateToText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddDays(1))
-                            End Select
+            For i = 0 To datShopInRegionTable.Rows.Count - 1
 
-                        Case "5", "6", "7", "8", "9", "19", "12", "14", "21"
-                            loadDateFromText = ""
-                            loadDateToText = ""
-
-                        Case Else
-                            loadDateFromText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddYears(-20))
-                            loadDateToText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddDays(1))
-
-                    End Select
+                ' In centralize mode each source shop gets one batch, shared by all of its data types
+                ' and targets. Otherwise -1 is passed.
+                If GlobalVariable.isCentralizeMode Then
+                    batchDetailID = GlobalVariable.clsImportExportData.CreateNewBatchDetailForExportData(GlobalVariable.manageConn, CInt(datShopInRegionTable.Rows(i)("ProductLevelID")))
+                Else
+                    batchDetailID = -1
                 End If
 
-                For j = 0 To datRegionTable.Rows.Count - 1
+                For currentDataIndex = 0 To Me.lvwExportDataSummary.Items.Count - 1
 
-                    Me.lblDataProgress.Text = GlobalVariable.langManageData.GetLanguageText(3, 39, "Export Data ")
-                    Me.lblDataProgress.Refresh()
-                    currentProgress = currentProgress + 1
-                    ' Value must never pass Maximum, or the progress bar throws. This count rises
-                    ' once per innermost call, which is data types × source shops × target shops,
-                    ' so it ends exactly at m.
-                    Me.pgbDataProgress.Value = currentProgress
-                    Me.pgbDataProgress.Refresh()
+                    If GlobalVariable.userExportMode = ExportMode.Normal Then
+                        'Import Mode Is  Normal, Override All Loaddate setting to make export system export data since begin of program.
+                        strExportDataType = Me.lvwExportDataSummary.Items(currentDataIndex).SubItems.Item(Me.POSITION_DATATYPEID).Text
+                        ' In Normal mode the time page is skipped, so each data type gets its own date
+                        ' range here. This overrides anything set above. Most types get the 20-year
+                        ' range. Types in the second list get empty bounds. Type 4 depends on the
+                        ' program type, and unknown IDs fall to the 20-year range.
+                        Select Case strExportDataType
+                            Case "1", "2", "3", "10", "11", "13", "15", "16", "17", "18", "20", "23", "22"
+                                loadDateFromText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddYears(-20))
+                                loadDateToText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddDays(1))
 
-                    strProgressString = TransferImportExportModule.ReturnExportDataStringForProgressbar(CInt(Me.lvwExportDataSummary.Items(currentDataIndex).SubItems.Item(Me.POSITION_DATATYPEID).Text), CStr(datRegionTable.Rows(j)("ProductLevelName")))
-                    TransferImportExportModule.SetDisplayProgress(Me.lblDataProgress, Me.pgbDataProgress, strProgressString, currentProgress)
-                    If GlobalVariable.clsImportExportData.ExportDataToSendFolder(CInt(Me.lvwExportDataSummary.Items(currentDataIndex).SubItems.Item(Me.POSITION_DATATYPEID).Text), GlobalVariable.manageConn, CInt(datRegionTable.Rows(j)("RegionID")), CInt(datShopInRegionTable.Rows(i)("ProductLevelID")), CInt(datRegionTable.Rows(j)("ProductLevelID")), loadDateFromText, loadDateToText, GlobalVariable.LoginStaffID, batchDetailID, ProgramCommandData.Normal) = False Then
-                        bolNormalExportSuccess = False
+                            Case "4"
+                                'Centralize Even Smallest Unit Export Smallest Data, And Send To Send Folder
+                                Select Case GlobalVariable.programType
+                                    Case ProgramFor.HeadQuarter
+                                        loadDateFromText = ""
+                                        loadDateToText = ""
+                                    Case ProgramFor.Branch
+                                        loadDateFromText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddYears(-20))
+                                        loadDateToText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddDays(1))
+                                End Select
+
+                            Case "5", "6", "7", "8", "9", "19", "12", "14", "21"
+                                loadDateFromText = ""
+                                loadDateToText = ""
+
+                            Case Else
+                                loadDateFromText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddYears(-20))
+                                loadDateToText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddDays(1))
+
+                        End Select
                     End If
+
+                    For j = 0 To datRegionTable.Rows.Count - 1
+
+                        Me.lblDataProgress.Text = GlobalVariable.langManageData.GetLanguageText(3, 39, "Export Data ")
+                        Me.lblDataProgress.Refresh()
+                        currentProgress = currentProgress + 1
+                        ' Value must never pass Maximum, or the progress bar throws. This count rises
+                        ' once per innermost call, which is data types × source shops × target shops,
+                        ' so it ends exactly at m.
+                        Me.pgbDataProgress.Value = currentProgress
+                        Me.pgbDataProgress.Refresh()
+
+                        strProgressString = TransferImportExportModule.ReturnExportDataStringForProgressbar(CInt(Me.lvwExportDataSummary.Items(currentDataIndex).SubItems.Item(Me.POSITION_DATATYPEID).Text), CStr(datRegionTable.Rows(j)("ProductLevelName")))
+                        TransferImportExportModule.SetDisplayProgress(Me.lblDataProgress, Me.pgbDataProgress, strProgressString, currentProgress)
+                        If GlobalVariable.clsImportExportData.ExportDataToSendFolder(CInt(Me.lvwExportDataSummary.Items(currentDataIndex).SubItems.Item(Me.POSITION_DATATYPEID).Text), GlobalVariable.manageConn, CInt(datRegionTable.Rows(j)("RegionID")), CInt(datShopInRegionTable.Rows(i)("ProductLevelID")), CInt(datRegionTable.Rows(j)("ProductLevelID")), loadDateFromText, loadDateToText, GlobalVariable.LoginStaffID, batchDetailID, ProgramCommandData.Normal) = False Then
+                            bolNormalExportSuccess = False
+                        End If
+                    Next
                 Next
             Next
-        Next
-
-        ' The flag is cleared before the form closes, so the next export can start.
-        GlobalVariable.bolExportDataWorking = False
-        Me.pnlTransferDataProgress.Visible = False
+        Finally
+            ' The flag is cleared, also after an error, so the next export can start.
+            GlobalVariable.bolExportDataWorking = False
+            Me.pnlTransferDataProgress.Visible = False
+        End Try
         If bolNormalExportSuccess = False Then
             NotifyIconAndContextModule.DisplayNotifyBallonMessage(GlobalVariable.langManageData.GetLanguageText(3, 37, "Export Data Is Not Success. Please Check Error Log."), NotifyIconEx.NotifyIconEx.NotifyInfoFlags.Error, 500)
         Else
@@ -511,129 +513,131 @@ Public Class frmExportDataWizzard
         Else
             GlobalVariable.bolExportDataWorking = True
         End If
-        Me.pnlTransferDataProgress.Visible = True
-        Me.pnlTransferDataProgress.BringToFront()
-        TransferImportExportModule.SetDisplayProgress(Me.lblDataProgress, Me.pgbDataProgress, TextInControl.strTextPrepareDataForExport, 0)
+        Try
+            Me.pnlTransferDataProgress.Visible = True
+            Me.pnlTransferDataProgress.BringToFront()
+            TransferImportExportModule.SetDisplayProgress(Me.lblDataProgress, Me.pgbDataProgress, TextInControl.strTextPrepareDataForExport, 0)
 
-        If GlobalVariable.userExportMode = ExportMode.Advance Then
-            'Advance Mode
-            '=========================================================================================================
-            If Me.optExportDataSelectDate.Checked Then
-                If Me.dtpExportDateFrom.Value > Me.dtpExportDateTo.Value Then
-                    loadDateFrom = Me.dtpExportDateTo.Value
-                    loadDateFromText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(loadDateFrom.Date)
-                    loadDateTo = Me.dtpExportDateFrom.Value.AddDays(1)
-                    loadDateToText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(loadDateTo.Date)
+            If GlobalVariable.userExportMode = ExportMode.Advance Then
+                'Advance Mode
+                '=========================================================================================================
+                If Me.optExportDataSelectDate.Checked Then
+                    If Me.dtpExportDateFrom.Value > Me.dtpExportDateTo.Value Then
+                        loadDateFrom = Me.dtpExportDateTo.Value
+                        loadDateFromText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(loadDateFrom.Date)
+                        loadDateTo = Me.dtpExportDateFrom.Value.AddDays(1)
+                        loadDateToText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(loadDateTo.Date)
+                    Else
+                        loadDateFrom = Me.dtpExportDateFrom.Value
+                        loadDateFromText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(loadDateFrom.Date)
+                        loadDateTo = Me.dtpExportDateTo.Value.AddDays(1)
+                        loadDateToText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(loadDateTo.Date)
+                    End If
                 Else
-                    loadDateFrom = Me.dtpExportDateFrom.Value
-                    loadDateFromText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(loadDateFrom.Date)
-                    loadDateTo = Me.dtpExportDateTo.Value.AddDays(1)
-                    loadDateToText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(loadDateTo.Date)
-                End If
-            Else
-                If Me.optExportDataFromLastestDate.Checked Then
-                    loadDateFromText = ""
-                    loadDateToText = ""
-                Else
-                    If Me.optExportDataAll.Checked Then
-                        loadDateFromText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddYears(-20))
-                        loadDateToText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddDays(1))
+                    If Me.optExportDataFromLastestDate.Checked Then
+                        loadDateFromText = ""
+                        loadDateToText = ""
+                    Else
+                        If Me.optExportDataAll.Checked Then
+                            loadDateFromText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddYears(-20))
+                            loadDateToText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddDays(1))
+                        End If
                     End If
                 End If
             End If
-        End If
 
-        strTempQuery = CStr(GlobalVariable.LoginRegionID)
-        datShopInRegionTable = GlobalVariable.clsListRegion.ListShopNameInRegion(GlobalVariable.manageConn, strTempQuery)
+            strTempQuery = CStr(GlobalVariable.LoginRegionID)
+            datShopInRegionTable = GlobalVariable.clsListRegion.ListShopNameInRegion(GlobalVariable.manageConn, strTempQuery)
 
-        strTempRegion = ""
-        For currentRegionIndex = 0 To Me.lvwExportRegionSummary.Items.Count - 1
-            strTempRegion = strTempRegion & Me.lvwExportRegionSummary.Items(currentRegionIndex).SubItems.Item(Me.POSITION_REGIONID).Text & ", "
-        Next
-        If strTempRegion <> "" Then
-            strTempRegion = Mid$(strTempRegion, 1, Len(strTempRegion) - 2)
-            datRegionTable = GlobalVariable.clsListRegion.ListShopNameInRegion(GlobalVariable.manageConn, strTempRegion)
-        Else
-            datRegionTable = New DataTable
-        End If
-
-        ' The dates worked out from the time page are cleared here. The criteria list below always
-        ' uses the per-data-type rule, whatever the export mode.
-        loadDateFromText = ""
-        loadDateToText = ""
-        newTransferDataCriteriaList = New List(Of TransferDataCriteria)
-        For currentDataIndex = 0 To Me.lvwExportDataSummary.Items.Count - 1
-
-            strExportDataType = Me.lvwExportDataSummary.Items(currentDataIndex).SubItems.Item(Me.POSITION_DATATYPEID).Text
-            Select Case strExportDataType
-                Case "1", "2", "3", "10", "11", "13", "15", "16", "17", "18", "20", "23", "22"
-                    loadDateFromText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddYears(-20))
-                    loadDateToText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddDays(1))
-
-                Case "4"
-                    'Centralize Even Smallest Unit Export Smallest Data, And Send To Send Folder
-                    Select Case GlobalVariable.programType
-                        Case ProgramFor.HeadQuarter
-                            loadDateFromText = ""
-                            loadDateToText = ""
-                        Case ProgramFor.Branch
-                            loadDateFromText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddYears(-20))
-                            loadDateToText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddDays(1))
-                    End Select
-
-                Case "5", "6", "7", "8", "9", "19", "12", "14", "21"
-                    loadDateFromText = ""
-                    loadDateToText = ""
-
-                Case Else
-                    loadDateFromText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddYears(-20))
-                    loadDateToText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddDays(1))
-
-            End Select
-            ' Built once before the loops and reused for every shop pair, so all targets get the
-            ' same types and date bounds.
-            newTransferDataCriteria = TransferDataCriteria.NewDataCriteria(CInt(Me.lvwExportDataSummary.Items(currentDataIndex).SubItems.Item(Me.POSITION_DATATYPEID).Text), loadDateFromText, loadDateToText)
-            newTransferDataCriteriaList.Add(newTransferDataCriteria)
-        Next
-
-        'Effect of Region
-        m = datShopInRegionTable.Rows.Count * datRegionTable.Rows.Count
-        If m = 0 Then
-            m = 1
-        End If
-        Me.pgbDataProgress.Maximum = m
-
-        For i = 0 To datShopInRegionTable.Rows.Count - 1
-            For j = 0 To datRegionTable.Rows.Count - 1
-
-                Me.lblDataProgress.Text = GlobalVariable.langManageData.GetLanguageText(3, 39, "Export Data ")
-                Me.lblDataProgress.Refresh()
-                currentProgress = currentProgress + 1
-                Me.pgbDataProgress.Value = currentProgress
-                Me.pgbDataProgress.Refresh()
-
-                ' A null IP address or database name is passed on as an empty string.
-                If IsDBNull(datRegionTable.Rows(j)("IPAddress")) = False Then
-                    targetIPAddress = CStr(datRegionTable.Rows(j)("IPAddress"))
-                Else
-                    targetIPAddress = ""
-                End If
-                If IsDBNull(datRegionTable.Rows(j)("DatabaseName")) = False Then
-                    targetDatabaseName = CStr(datRegionTable.Rows(j)("DatabaseName"))
-                Else
-                    targetDatabaseName = ""
-                End If
-
-                strProgressString = TransferImportExportModule.ReturnExportDataStringForProgressbar(-1, CStr(datRegionTable.Rows(j)("ProductLevelName")))
-                TransferImportExportModule.SetDisplayProgress(Me.lblDataProgress, Me.pgbDataProgress, strProgressString, currentProgress)
-                ' The source region comes from the login region's shop row, and the target region
-                ' from the picked shop's row.
-                GlobalVariable.clsImportExportData.DirectExportImportData(newTransferDataCriteriaList, GlobalVariable.manageConn, targetIPAddress, targetDatabaseName, CInt(datShopInRegionTable.Rows(i)("RegionID")), CInt(datRegionTable.Rows(j)("RegionID")), CInt(datShopInRegionTable.Rows(i)("ProductLevelID")), CInt(datRegionTable.Rows(j)("ProductLevelID")), GlobalVariable.LoginStaffID)
+            strTempRegion = ""
+            For currentRegionIndex = 0 To Me.lvwExportRegionSummary.Items.Count - 1
+                strTempRegion = strTempRegion & Me.lvwExportRegionSummary.Items(currentRegionIndex).SubItems.Item(Me.POSITION_REGIONID).Text & ", "
             Next
-        Next
+            If strTempRegion <> "" Then
+                strTempRegion = Mid$(strTempRegion, 1, Len(strTempRegion) - 2)
+                datRegionTable = GlobalVariable.clsListRegion.ListShopNameInRegion(GlobalVariable.manageConn, strTempRegion)
+            Else
+                datRegionTable = New DataTable
+            End If
 
-        GlobalVariable.bolExportDataWorking = False
-        Me.pnlTransferDataProgress.Visible = False
+            ' The dates worked out from the time page are cleared here. The criteria list below always
+            ' uses the per-data-type rule, whatever the export mode.
+            loadDateFromText = ""
+            loadDateToText = ""
+            newTransferDataCriteriaList = New List(Of TransferDataCriteria)
+            For currentDataIndex = 0 To Me.lvwExportDataSummary.Items.Count - 1
+
+                strExportDataType = Me.lvwExportDataSummary.Items(currentDataIndex).SubItems.Item(Me.POSITION_DATATYPEID).Text
+                Select Case strExportDataType
+                    Case "1", "2", "3", "10", "11", "13", "15", "16", "17", "18", "20", "23", "22"
+                        loadDateFromText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddYears(-20))
+                        loadDateToText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddDays(1))
+
+                    Case "4"
+                        'Centralize Even Smallest Unit Export Smallest Data, And Send To Send Folder
+                        Select Case GlobalVariable.programType
+                            Case ProgramFor.HeadQuarter
+                                loadDateFromText = ""
+                                loadDateToText = ""
+                            Case ProgramFor.Branch
+                                loadDateFromText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddYears(-20))
+                                loadDateToText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddDays(1))
+                        End Select
+
+                    Case "5", "6", "7", "8", "9", "19", "12", "14", "21"
+                        loadDateFromText = ""
+                        loadDateToText = ""
+
+                    Case Else
+                        loadDateFromText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddYears(-20))
+                        loadDateToText = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(Now.AddDays(1))
+
+                End Select
+                ' Built once before the loops and reused for every shop pair, so all targets get the
+                ' same types and date bounds.
+                newTransferDataCriteria = TransferDataCriteria.NewDataCriteria(CInt(Me.lvwExportDataSummary.Items(currentDataIndex).SubItems.Item(Me.POSITION_DATATYPEID).Text), loadDateFromText, loadDateToText)
+                newTransferDataCriteriaList.Add(newTransferDataCriteria)
+            Next
+
+            'Effect of Region
+            m = datShopInRegionTable.Rows.Count * datRegionTable.Rows.Count
+            If m = 0 Then
+                m = 1
+            End If
+            Me.pgbDataProgress.Maximum = m
+
+            For i = 0 To datShopInRegionTable.Rows.Count - 1
+                For j = 0 To datRegionTable.Rows.Count - 1
+
+                    Me.lblDataProgress.Text = GlobalVariable.langManageData.GetLanguageText(3, 39, "Export Data ")
+                    Me.lblDataProgress.Refresh()
+                    currentProgress = currentProgress + 1
+                    Me.pgbDataProgress.Value = currentProgress
+                    Me.pgbDataProgress.Refresh()
+
+                    ' A null IP address or database name is passed on as an empty string.
+                    If IsDBNull(datRegionTable.Rows(j)("IPAddress")) = False Then
+                        targetIPAddress = CStr(datRegionTable.Rows(j)("IPAddress"))
+                    Else
+                        targetIPAddress = ""
+                    End If
+                    If IsDBNull(datRegionTable.Rows(j)("DatabaseName")) = False Then
+                        targetDatabaseName = CStr(datRegionTable.Rows(j)("DatabaseName"))
+                    Else
+                        targetDatabaseName = ""
+                    End If
+
+                    strProgressString = TransferImportExportModule.ReturnExportDataStringForProgressbar(-1, CStr(datRegionTable.Rows(j)("ProductLevelName")))
+                    TransferImportExportModule.SetDisplayProgress(Me.lblDataProgress, Me.pgbDataProgress, strProgressString, currentProgress)
+                    ' The source region comes from the login region's shop row, and the target region
+                    ' from the picked shop's row.
+                    GlobalVariable.clsImportExportData.DirectExportImportData(newTransferDataCriteriaList, GlobalVariable.manageConn, targetIPAddress, targetDatabaseName, CInt(datShopInRegionTable.Rows(i)("RegionID")), CInt(datRegionTable.Rows(j)("RegionID")), CInt(datShopInRegionTable.Rows(i)("ProductLevelID")), CInt(datRegionTable.Rows(j)("ProductLevelID")), GlobalVariable.LoginStaffID)
+                Next
+            Next
+        Finally
+            GlobalVariable.bolExportDataWorking = False
+            Me.pnlTransferDataProgress.Visible = False
+        End Try
         NotifyIconAndContextModule.DisplayNotifyBallonMessage(GlobalVariable.langManageData.GetLanguageText(3, 38, "Export Data Success."), NotifyIconEx.NotifyIconEx.NotifyInfoFlags.Info, 500)
         Me.Close()
     End Sub
@@ -671,10 +675,10 @@ Public Class frmExportDataWizzard
         datTable = GlobalVariable.clsListRegion.ListShopNameNotInCurrentRegion(GlobalVariable.manageConn, GlobalVariable.LoginRegionID)
 
         Me.lvwExportRegion.Items.Clear()
+        ' With no other region there is nothing to list.
+        If datTable.Rows.Count = 0 Then Exit Sub
         For currentRegionIndex = 0 To datTable.Rows.Count
-            ' The extra pass writes the last pending region and then leaves. With no rows at all,
-            ' the first pass is also this one, and a single row with an empty name and region ID 0
-            ' is added.
+            ' The extra pass writes the last pending region and then leaves.
             If currentRegionIndex = datTable.Rows.Count Then
                 bolInsertText = True
             ElseIf currentRegionIndex = 0 Then

@@ -235,10 +235,11 @@ Public Class frmMainManageData
             ' The branch import works on a copy, and the original data set is passed to the
             ' marking step.
             arrExportDataToBranch = arrExportData(I).Copy
-            GlobalVariable.clsImportExportData.AutoImportDataSetToBranch(manageConn, arrExportDataToBranch, strMsg)
+            GlobalVariable.clsImportExportData.AutoImportDataSetToBranch(connBranch, arrExportDataToBranch, strMsg)
 
-            GlobalVariable.clsImportExportData.AutoSetDataInDataSetExportToBranchAtHQ(connBranch, arrExportData(I), strMsg)
+            GlobalVariable.clsImportExportData.AutoSetDataInDataSetExportToBranchAtHQ(manageConn, arrExportData(I), strMsg)
         Next
+        connBranch.Close()
     End Sub
 
     Private Sub xcmdTestAutoExportToHQ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles xcmdTestAutoExportToHQ.Click
@@ -270,6 +271,7 @@ Public Class frmMainManageData
             GlobalVariable.clsImportExportData.AutoImportDataSetToHQ(connHQ, arrExportData(I), strMsg)
             GlobalVariable.clsImportExportData.AutoSetDataInDataSetExportToHQAtBranch(manageConn, arrExportData(I), strMsg)
         Next
+        connHQ.Close()
 
     End Sub
     Private Sub TRun()
@@ -313,6 +315,7 @@ Public Class frmMainManageData
             GlobalVariable.clsImportExportData.SyncData_ImportDataSetToDatabase(connHQ, arrExportDataToHQ, strMsg)
             GlobalVariable.clsImportExportData.SyncData_UpdateSuccessSyncData(manageConn, arrExportData(I), strMsg)
         Next
+        connHQ.Close()
     End Sub
 
     Private Sub xcmdTestExportEachTerminal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles xcmdTestExportEachTerminal.Click

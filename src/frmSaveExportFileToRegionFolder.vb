@@ -167,6 +167,8 @@ Public Class frmSaveExportFileToRegionFolder
 
         dtblRegion = clsListRegion.ListShopNameNotInCurrentRegion(manageConn, LoginRegionID)
         lvwExportRegion.Items.Clear()
+        ' With no other region there is nothing to list.
+        If dtblRegion.Rows.Count = 0 Then Exit Sub
         ' The loop runs one pass past the last row, to Rows.Count, so that the final region is
         ' flushed into the list. That extra pass exits before reading any row. Rows must come
         ' sorted by RegionID, because a region ends only when the ID changes. For example, rows

@@ -253,6 +253,8 @@ Public Class frmSetDataTypeGroup
         '1. Delete all data in current group
         Dim dataTypeGroupIDIndex As Integer
 
+        ' With no group chosen there is nothing to save.
+        If cboDataTypeGroup.SelectedIndex < 0 Then Exit Sub
         dataTypeGroupIDIndex = dataTypeGroupID(cboDataTypeGroup.SelectedIndex)
 
         ' The whole group is rewritten, delete first and then insert. Types moved back to the left
@@ -285,34 +287,35 @@ Public Class frmSetDataTypeGroup
         End If
 
         bolExportDataWorking = True
+        Try
+            Dim fromShopID As String
+            Dim dtShopIn As DataTable
+            Dim dtShopNotIn As DataTable
 
-        Dim fromShopID As String
-        Dim dtShopIn As DataTable
-        Dim dtShopNotIn As DataTable
+            fromShopID = CStr(LoginRegionID)
 
-        fromShopID = CStr(LoginRegionID)
+            dtShopIn = clsListRegion.ListShopNameInRegion(manageConn, fromShopID)
+            dtShopNotIn = clsListRegion.ListShopNameNotInCurrentRegion(manageConn, CInt(fromShopID))
 
-        dtShopIn = clsListRegion.ListShopNameInRegion(manageConn, fromShopID)
-        dtShopNotIn = clsListRegion.ListShopNameNotInCurrentRegion(manageConn, CInt(fromShopID))
+            Dim intTotalShopCom As Integer
+            Dim i As Integer
+            Dim j As Integer
 
-        Dim intTotalShopCom As Integer
-        Dim i As Integer
-        Dim j As Integer
+            intTotalShopCom = dtShopIn.Rows.Count * dtShopNotIn.Rows.Count
+            If intTotalShopCom = 0 Then
+                intTotalShopCom = 1
+            End If
 
-        intTotalShopCom = dtShopIn.Rows.Count * dtShopNotIn.Rows.Count
-        If intTotalShopCom = 0 Then
-            intTotalShopCom = 1
-        End If
-
-        ' One export per pair of a shop in the login region and a shop outside it. For example, 2
-        ' inside and 5 outside give 10 exports.
-        For i = 0 To dtShopIn.Rows.Count - 1
-            For j = 0 To dtShopNotIn.Rows.Count - 1
-                clsImportExportData.ExportDataToSendFolder(-1, manageConn, CInt(dtShopNotIn.Rows(j)("RegionID")), CInt(dtShopIn.Rows(i)("ProductLevelID")), CInt(dtShopNotIn.Rows(j)("ProductLevelID")), "", "", LoginStaffID, ProgramCommandData.cmdTransferDataType)
+            ' One export per pair of a shop in the login region and a shop outside it. For example, 2
+            ' inside and 5 outside give 10 exports.
+            For i = 0 To dtShopIn.Rows.Count - 1
+                For j = 0 To dtShopNotIn.Rows.Count - 1
+                    clsImportExportData.ExportDataToSendFolder(-1, manageConn, CInt(dtShopNotIn.Rows(j)("RegionID")), CInt(dtShopIn.Rows(i)("ProductLevelID")), CInt(dtShopNotIn.Rows(j)("ProductLevelID")), "", "", LoginStaffID, ProgramCommandData.cmdTransferDataType)
+                Next
             Next
-        Next
-
-        bolExportDataWorking = False
+        Finally
+            bolExportDataWorking = False
+        End Try
 
         System.Windows.Forms.MessageBox.Show(langManageData.GetLanguageText(3, 92, "Export Transfer DataType Success."), langManageData.GetLanguageText(3, 93, "Export Success."), MessageBoxButtons.OK, MessageBoxIcon.Information)
 

@@ -15,8 +15,8 @@ End Enum
 
 Public Class frmSetPreference
     Private Sub frmSetPreference_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        lblManageDataVersion.Text = langManageData.GetLanguageText(3, 84, "Manage Data Class DLL Version") + " = 6.3.0.3"
         Call SetTextInButton()
+        lblManageDataVersion.Text = langManageData.GetLanguageText(3, 84, "Manage Data Class DLL Version") + " = 6.3.0.3"
 
         ' When the key is missing the default is "60", the same value Ok saves for non-numeric
         ' input.

@@ -187,166 +187,170 @@ Public Class frmTransferDataDirectLink
         Else
 
             bolExportDataWorking = True
-            pnlTransferDataProgress.Visible = True
-            pnlTransferDataProgress.BringToFront()
-            SetDisplayProgress(lblDataProgress, pgbDataProgress, strTextPrepareDataForExport, 0)
+            Try
+                pnlTransferDataProgress.Visible = True
+                pnlTransferDataProgress.BringToFront()
+                SetDisplayProgress(lblDataProgress, pgbDataProgress, strTextPrepareDataForExport, 0)
 
-            'get date for export data that user selected
-            Dim strExportDateFrom, strExportDateTo As String
+                'get date for export data that user selected
+                Dim strExportDateFrom, strExportDateTo As String
 
-            ' In Normal mode the dates are chosen per data type inside the export loop instead.
-            If userExportMode = ExportMode.Advance Then
-                If optExportDataSelectDate.Checked = True Then
-                    'user select date to export data
-                    If dtpExportDateFrom.Value > dtpExportDateTo.Value Then
-                        ' If From is later than To, the dates are swapped. The end is midnight
-                        ' after the later day, so that whole day is included. For example, From
-                        ' the 5th and To the 3rd give the 3rd 00:00 to the 6th 00:00.
-                        strExportDateFrom = FormatDateForMySQL(dtpExportDateTo.Value.Date)
-                        strExportDateTo = FormatDateForMySQL(dtpExportDateFrom.Value.AddDays(1).Date)
-                    Else
-                        strExportDateFrom = FormatDateForMySQL(dtpExportDateFrom.Value.Date)
-                        strExportDateTo = FormatDateForMySQL(dtpExportDateTo.Value.AddDays(1).Date)
+                ' In Normal mode the dates are chosen per data type inside the export loop instead.
+                If userExportMode = ExportMode.Advance Then
+                    If optExportDataSelectDate.Checked = True Then
+                        'user select date to export data
+                        If dtpExportDateFrom.Value > dtpExportDateTo.Value Then
+                            ' If From is later than To, the dates are swapped. The end is midnight
+                            ' after the later day, so that whole day is included. For example, From
+                            ' the 5th and To the 3rd give the 3rd 00:00 to the 6th 00:00.
+                            strExportDateFrom = FormatDateForMySQL(dtpExportDateTo.Value.Date)
+                            strExportDateTo = FormatDateForMySQL(dtpExportDateFrom.Value.AddDays(1).Date)
+                        Else
+                            strExportDateFrom = FormatDateForMySQL(dtpExportDateFrom.Value.Date)
+                            strExportDateTo = FormatDateForMySQL(dtpExportDateTo.Value.AddDays(1).Date)
+                        End If
+
+                    ElseIf optExportDataFromLastestDate.Checked = True Then
+                        'export data from lastest export time
+
+                        strExportDateFrom = ""
+                        strExportDateTo = ""
+
+
+                    ElseIf optExportDataAll.Checked = True Then
+                        'export all data
+
+                        strExportDateFrom = FormatDateForMySQL(Now.AddYears(-20))
+                        strExportDateTo = FormatDateForMySQL(Now.AddDays(1))
+
                     End If
+                End If
 
-                ElseIf optExportDataFromLastestDate.Checked = True Then
-                    'export data from lastest export time
+                'get ID of shop in selected region 
+                Dim strRegionList As String
+                Dim dtbShopAreaTable, dtbShopProvinceTable As DataTable
 
+                ' Shops in the login region drive the outer loop. Shops in the selected regions are
+                ' read separately below.
+                strRegionList = LoginRegionID
+                dtbShopAreaTable = clsListRegion.ListShopNameInRegion(manageConn, strRegionList)
+
+                'get shop in all province in group tree
+
+                strRegionList = ""
+                For intCount = 0 To lvwExportRegionSummary.Items.Count - 1
+                    ' Builds a list such as "7, 12, ". The trailing ", " is cut below, giving "7, 12".
+                    strRegionList = strRegionList & lvwExportRegionSummary.Items(intCount).SubItems(POSITION_REGIONID).Text & ", "
+                Next
+
+                If strRegionList <> "" Then
+                    strRegionList = Mid(strRegionList, 1, Len(strRegionList) - 2)
+                    dtbShopProvinceTable = clsListRegion.ListShopNameInRegion(manageConn, strRegionList)
+
+                Else
+                    'Not select other province for export.
+                    dtbShopProvinceTable = New DataTable
+
+                End If
+
+                Dim intProgress As Integer
+                Dim intProgressValue As Integer
+                Dim intDataTypeCount As Integer
+                Dim intShopAreaCount, intShopProvinceCount As Integer
+                ' One step per data type, per shop in the login region and per shop in the selected
+                ' regions, matching one increment in the innermost loop. For example, 3 data types, 2
+                ' area shops and 4 province shops give 24. If any count is zero the innermost loop
+                ' never runs, and Maximum is kept at 1 so the bar still has a range.
+                intProgress = lvwExportDataSummary.Items.Count * dtbShopAreaTable.Rows.Count * dtbShopProvinceTable.Rows.Count
+                If intProgress = 0 Then
+                    intProgress = 1
+                End If
+
+                pgbDataProgress.Maximum = intProgress
+
+                ' Normal mode starts from empty dates, which the selection below sets for each data
+                ' type; Advance mode keeps the dates chosen above.
+                If userExportMode = ExportMode.Normal Then
                     strExportDateFrom = ""
                     strExportDateTo = ""
-
-
-                ElseIf optExportDataAll.Checked = True Then
-                    'export all data
-
-                    strExportDateFrom = FormatDateForMySQL(Now.AddYears(-20))
-                    strExportDateTo = FormatDateForMySQL(Now.AddDays(1))
-
-                End If
-            End If
-
-            'get ID of shop in selected region 
-            Dim strRegionList As String
-            Dim dtbShopAreaTable, dtbShopProvinceTable As DataTable
-
-            ' Shops in the login region drive the outer loop. Shops in the selected regions are
-            ' read separately below.
-            strRegionList = LoginRegionID
-            dtbShopAreaTable = clsListRegion.ListShopNameInRegion(manageConn, strRegionList)
-
-            'get shop in all province in group tree
-
-            strRegionList = ""
-            For intCount = 0 To lvwExportRegionSummary.Items.Count - 1
-                ' Builds a list such as "7, 12, ". The trailing ", " is cut below, giving "7, 12".
-                strRegionList = strRegionList & lvwExportRegionSummary.Items(intCount).SubItems(POSITION_REGIONID).Text & ", "
-            Next
-
-            If strRegionList <> "" Then
-                strRegionList = Mid(strRegionList, 1, Len(strRegionList) - 2)
-                dtbShopProvinceTable = clsListRegion.ListShopNameInRegion(manageConn, strRegionList)
-
-            Else
-                'Not select other province for export.
-                dtbShopProvinceTable = New DataTable
-
-            End If
-
-            Dim intProgress As Integer
-            Dim intProgressValue As Integer
-            Dim intDataTypeCount As Integer
-            Dim intShopAreaCount, intShopProvinceCount As Integer
-            ' One step per data type, per shop in the login region and per shop in the selected
-            ' regions, matching one increment in the innermost loop. For example, 3 data types, 2
-            ' area shops and 4 province shops give 24. If any count is zero the innermost loop
-            ' never runs, and Maximum is kept at 1 so the bar still has a range.
-            intProgress = lvwExportDataSummary.Items.Count * dtbShopAreaTable.Rows.Count * dtbShopProvinceTable.Rows.Count
-            If intProgress = 0 Then
-                intProgress = 1
-            End If
-
-            pgbDataProgress.Maximum = intProgress
-
-            ' From here on, the dates passed to the export stay empty unless the Normal-mode
-            ' selection below sets them for each data type.
-            strExportDateFrom = ""
-            strExportDateTo = ""
-
-            For intShopAreaCount = 0 To dtbShopAreaTable.Rows.Count - 1
-                'create new batch detail atom
-                Dim lngBatchDetailID As Integer
-
-                ' One batch detail per area shop, shared by every data type and province shop
-                ' exported for it.
-                If IsCentralizeMode = True Then
-                    lngBatchDetailID = clsImportExportData.CreateNewBatchDetailForExportData(manageConn, CType(dtbShopAreaTable.Rows(intShopAreaCount)("ProductLevelID"), Integer))
-                Else
-                    ' -1 marks that no batch detail was created.
-                    lngBatchDetailID = -1 'set to -1 becaouse it not use for program from centralize
                 End If
 
-                For intDataTypeCount = 0 To lvwExportDataSummary.Items.Count - 1
-                    If userExportMode = ExportMode.Normal Then
-                        ' Every branch sets both dates, so a data type's range never carries over
-                        ' from the previous data type in Normal mode.
-                        Select Case lvwExportDataSummary.Items(intDataTypeCount).SubItems(POSITION_DATATYPEID).Text
-                            Case "1", "2", "3", "10", "11", "13", "15", "16", "17", "18", "20", "23", "22"
-                                'export these data types from the begining date
-                                strExportDateFrom = FormatDateForMySQL(Now.AddYears(-20))
-                                strExportDateTo = FormatDateForMySQL(Now.AddDays(1))
+                For intShopAreaCount = 0 To dtbShopAreaTable.Rows.Count - 1
+                    'create new batch detail atom
+                    Dim lngBatchDetailID As Integer
 
-                            Case "4"
-                                Select Case programType
-                                    Case ProgramFor.Branch
-                                        strExportDateFrom = ""
-                                        strExportDateTo = ""
-
-                                    Case ProgramFor.HeadQuarter
-                                        strExportDateFrom = FormatDateForMySQL(Now.AddYears(-20))
-                                        strExportDateTo = FormatDateForMySQL(Now.AddDays(1))
-
-                                End Select
-
-                            Case "5", "6", "7", "8", "9", "19", "12", "14", "21"
-                                strExportDateFrom = ""
-                                strExportDateTo = ""
-
-                            Case Else
-                                strExportDateFrom = FormatDateForMySQL(Now.AddYears(-20))
-                                strExportDateTo = FormatDateForMySQL(Now.AddDays(1))
-
-                        End Select
-
+                    ' One batch detail per area shop, shared by every data type and province shop
+                    ' exported for it.
+                    If IsCentralizeMode = True Then
+                        lngBatchDetailID = clsImportExportData.CreateNewBatchDetailForExportData(manageConn, CType(dtbShopAreaTable.Rows(intShopAreaCount)("ProductLevelID"), Integer))
+                    Else
+                        ' -1 marks that no batch detail was created.
+                        lngBatchDetailID = -1 'set to -1 becaouse it not use for program from centralize
                     End If
 
-                    For intShopProvinceCount = 0 To dtbShopProvinceTable.Rows.Count - 1
+                    For intDataTypeCount = 0 To lvwExportDataSummary.Items.Count - 1
+                        If userExportMode = ExportMode.Normal Then
+                            ' Every branch sets both dates, so a data type's range never carries over
+                            ' from the previous data type in Normal mode.
+                            Select Case lvwExportDataSummary.Items(intDataTypeCount).SubItems(POSITION_DATATYPEID).Text
+                                Case "1", "2", "3", "10", "11", "13", "15", "16", "17", "18", "20", "23", "22"
+                                    'export these data types from the begining date
+                                    strExportDateFrom = FormatDateForMySQL(Now.AddYears(-20))
+                                    strExportDateTo = FormatDateForMySQL(Now.AddDays(1))
 
-                        ' The loop runs on the UI thread without pumping messages. Without these
-                        ' Refresh calls the label and bar would not repaint until the export ends.
-                        lblDataProgress.Text = "Export Data "
+                                Case "4"
+                                    Select Case programType
+                                        Case ProgramFor.Branch
+                                            strExportDateFrom = ""
+                                            strExportDateTo = ""
 
-                        lblDataProgress.Refresh()
-                        intProgressValue = intProgressValue + 1
-                        ' intProgressValue reaches at most intProgress, so Value never exceeds
-                        ' Maximum.
-                        pgbDataProgress.Value = intProgressValue
-                        pgbDataProgress.Refresh()
+                                        Case ProgramFor.HeadQuarter
+                                            strExportDateFrom = FormatDateForMySQL(Now.AddYears(-20))
+                                            strExportDateTo = FormatDateForMySQL(Now.AddDays(1))
 
-                        'set lable string for show when export data
-                        strRegionList = ReturnExportDataStringForProgressbar(CType(lvwExportDataSummary.Items(intDataTypeCount).SubItems(POSITION_DATATYPEID).Text, Integer), dtbShopProvinceTable.Rows(intShopProvinceCount)("ProductLevelName"))
-                        SetDisplayProgress(lblDataProgress, pgbDataProgress, strRegionList, intProgressValue)
+                                    End Select
 
-                        clsImportExportData.ExportDataToSendFolder(CType(lvwExportDataSummary.Items(intDataTypeCount).SubItems(POSITION_DATATYPEID).Text, Integer), manageConn, CType(dtbShopProvinceTable.Rows(intShopProvinceCount)("RegionID"), Integer), CType(dtbShopAreaTable.Rows(intShopAreaCount)("ProductLevelID"), Integer), CType(dtbShopProvinceTable.Rows(intShopProvinceCount)("ProductLevelID"), Integer), strExportDateFrom, strExportDateTo, LoginStaffID, lngBatchDetailID, pRoMiSe_ManageData_Class.ProgramCommandData.AllRegionFromIDOnlyOnProgram)
+                                Case "5", "6", "7", "8", "9", "19", "12", "14", "21"
+                                    strExportDateFrom = ""
+                                    strExportDateTo = ""
+
+                                Case Else
+                                    strExportDateFrom = FormatDateForMySQL(Now.AddYears(-20))
+                                    strExportDateTo = FormatDateForMySQL(Now.AddDays(1))
+
+                            End Select
+
+                        End If
+
+                        For intShopProvinceCount = 0 To dtbShopProvinceTable.Rows.Count - 1
+
+                            ' The loop runs on the UI thread without pumping messages. Without these
+                            ' Refresh calls the label and bar would not repaint until the export ends.
+                            lblDataProgress.Text = "Export Data "
+
+                            lblDataProgress.Refresh()
+                            intProgressValue = intProgressValue + 1
+                            ' intProgressValue reaches at most intProgress, so Value never exceeds
+                            ' Maximum.
+                            pgbDataProgress.Value = intProgressValue
+                            pgbDataProgress.Refresh()
+
+                            'set lable string for show when export data
+                            strRegionList = ReturnExportDataStringForProgressbar(CType(lvwExportDataSummary.Items(intDataTypeCount).SubItems(POSITION_DATATYPEID).Text, Integer), dtbShopProvinceTable.Rows(intShopProvinceCount)("ProductLevelName"))
+                            SetDisplayProgress(lblDataProgress, pgbDataProgress, strRegionList, intProgressValue)
+
+                            clsImportExportData.ExportDataToSendFolder(CType(lvwExportDataSummary.Items(intDataTypeCount).SubItems(POSITION_DATATYPEID).Text, Integer), manageConn, CType(dtbShopProvinceTable.Rows(intShopProvinceCount)("RegionID"), Integer), CType(dtbShopAreaTable.Rows(intShopAreaCount)("ProductLevelID"), Integer), CType(dtbShopProvinceTable.Rows(intShopProvinceCount)("ProductLevelID"), Integer), strExportDateFrom, strExportDateTo, LoginStaffID, lngBatchDetailID, pRoMiSe_ManageData_Class.ProgramCommandData.AllRegionFromIDOnlyOnProgram)
 
 
-                    Next intShopProvinceCount
+                        Next intShopProvinceCount
 
-                Next intDataTypeCount
+                    Next intDataTypeCount
 
-            Next intShopAreaCount
-
-            bolExportDataWorking = False
-            pnlTransferDataProgress.Visible = False
+                Next intShopAreaCount
+            Finally
+                bolExportDataWorking = False
+                pnlTransferDataProgress.Visible = False
+            End Try
             DisplayNotifyBallonMessage("Export Data Success.", NotifyIconEx.NotifyIconEx.NotifyInfoFlags.NIIF_INFO, 500)
             ' The form closes after a completed export.
             Me.Close()
@@ -378,6 +382,8 @@ Public Class frmTransferDataDirectLink
         dtbRegionShopTable = clsListRegion.ListShopNameNotInCurrentRegion(manageConn, LoginRegionID)
 
         lvwExportRegion.Items.Clear()
+        ' With no other region there is nothing to list.
+        If dtbRegionShopTable.Rows.Count = 0 Then Exit Sub
 
         ' The loop runs one pass past the last row so that the final region is written out. Rows
         ' of one RegionID must be adjacent, or that region gets several entries.

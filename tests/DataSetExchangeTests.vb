@@ -21,4 +21,18 @@ Public Class DataSetExchangeTests
         Assert.Equal(1L, CLng(Scalar("pmd_ds2", "Select Count(*) From Members")))
         Assert.Equal("51", String.Join(",", dataSets(0).Tables("Members").Rows.Cast(Of DataRow).Select(Function(r) r("MemberID"))))
     End Sub
+
+    <Fact>
+    Public Sub AutoExportToBranchWritesTheBranchAndRecordsTheExportHere()
+        CreateDatabase("pmd_ds1", RegionSeed("pmd_ds1", "pmd_ds2"))
+        ' The database that the test button names.
+        CreateDatabase("shabu_torronex")
+        RunProgram(SettingsXml("pmd_ds1", NewExchangeDirectory()), Sub(main)
+                                                                       main.xcmdTestAutoExportToBranch.Visible = True
+                                                                       main.xcmdTestAutoExportToBranch.PerformClick()
+                                                                   End Sub)
+        Assert.Equal(1L, CLng(Scalar("shabu_torronex", "Select Count(*) From Members")))
+        Assert.Equal(0L, CLng(Scalar("shabu_torronex", "Select Count(*) From TransferDataLog")))
+        Assert.Equal(2L, CLng(Scalar("pmd_ds1", "Select Count(*) From TransferDataLog Where GroupType = 1 AND DataType = 3")))
+    End Sub
 End Class

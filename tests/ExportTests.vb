@@ -49,6 +49,22 @@ Public Class ExportTests
     End Sub
 
     <Fact>
+    Public Sub AnExportStoppedByAnErrorLetsTheNextOneRun()
+        CreateDatabase("pmd_exp", RegionSeed("pmd_exp", "pmd_exp2") & "UPDATE ProductLevel Set ProductLevelName = NULL Where ProductLevelID = 4;")
+        Dim exchange As String = NewExchangeDirectory()
+        Dim firstError As Exception = Nothing
+        RunProgram(SettingsXml("pmd_exp", exchange), Sub(main)
+                                                         ' Shop Four has no name to show in the progress.
+                                                         firstError = Record.Exception(Sub() ExportWithWizard(0, 1))
+                                                         Exec("pmd_exp", "UPDATE ProductLevel Set ProductLevelName = 'Shop Four' Where ProductLevelID = 4")
+                                                         ExportWithWizard(0, 1)
+                                                     End Sub)
+        Assert.NotNull(firstError)
+        Assert.DoesNotContain(MessageTexts, Function(t) t.StartsWith("Other Export Data Process Running."))
+        Assert.Equal(2, SendFiles(exchange, "2_2_*_4_*").Length)
+    End Sub
+
+    <Fact>
     Public Sub AdvanceModeExportsBetweenTheChosenDates()
         CreateDatabase("pmd_exp", RegionSeed("pmd_exp", "pmd_exp2") & "INSERT INTO Staffs (StaffID, StaffCode, UpdateDate) VALUES (8, 'ST8', NOW() - INTERVAL 40 DAY);")
         Dim exchange As String = NewExchangeDirectory()

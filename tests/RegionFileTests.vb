@@ -38,11 +38,17 @@ Public Class RegionFileTests
     Public Sub FileToRegionWithNoRegionOrACancelledFolderCopiesNothing()
         Dim exchange As String = Nothing
         Dim target As String = NewExchangeDirectory()
-        Dim noRegion As String = Nothing, cancelled As String = Nothing
+        Dim noRegion As String = Nothing, cancelled As String = Nothing, listedWithoutOtherRegions As Integer = -1
         RunProgram(Prepare(exchange), Sub(main)
                                           noRegion = CopyTo(target, DialogResult.OK, -1)
                                           cancelled = CopyTo(target, DialogResult.Cancel)
+                                          Exec("pmd_rf", "DELETE FROM ProductRegion WHERE RegionID <> 1")
+                                          Dim frm As New frmSaveExportFileToRegionFolder(frmSaveExportFileToRegionFolder.DisplayFormType.CopyFileToEachRegion)
+                                          frm.Show()
+                                          listedWithoutOtherRegions = frm.lvwExportRegion.Items.Count
+                                          frm.Close()
                                       End Sub)
+        Assert.Equal(0, listedWithoutOtherRegions)
         Assert.Equal("", noRegion)
         Assert.Equal("", cancelled)
         Assert.Contains(MessageTexts, Function(t) t.Contains("Please select region to copy export file."))

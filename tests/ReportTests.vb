@@ -77,8 +77,10 @@ Public Class ReportTests
                                                             frm.Close()
                                                         End Sub)
         Assert.Equal({"Day|Shop|Product|Staff"}, month.Take(1).ToArray())
-        Assert.Equal(2, month.Length)
-        Assert.StartsWith(CStr(Now.Day) & "|Shop Three|", month(1))
+        ' Shop Four had no import this month and keeps a row without a day.
+        Assert.Equal(3, month.Length)
+        Assert.Equal("|Shop Four||", month(1))
+        Assert.StartsWith(CStr(Now.Day) & "|Shop Three|", month(2))
         Assert.Equal("Region|Shop|Product|Staff", day(0))
         Assert.Equal(3, day.Length)
         Assert.Equal(3, dayFiles.Length)

@@ -34,6 +34,9 @@ Public Class StartRuleTests
         TextInControl.InitialLanguageData(profileWithFile)
         Assert.Equal("ตกลง", TextInControl.strTextOK)
         Assert.Equal("Cancel", TextInControl.strTextCancel)
+        ' A later start reads the folder the first one kept.
+        TextInControl.InitialLanguageData(profileWithFile)
+        Assert.Equal("ตกลง", TextInControl.strTextOK)
 
         Dim profileWithoutFile As New AMS.Profile.Xml With {.Name = Path.Combine(folder, "without.xml")}
         profileWithoutFile.SetValue("FrontDataSetting", "ProgramLanguageFolder", Path.Combine(folder, "missing"))
@@ -57,5 +60,22 @@ Public Class StartRuleTests
         Assert.Equal("a\b's.xml", row("FileName"))
         Assert.Equal("O'Brien \ Co", Scalar("pmd_rules", "Select ProductLevelName From ProductLevel"))
         Assert.Equal(New Date(Now.Year, Now.Month, Now.Day, 8, 0, 0), CDate(Scalar("pmd_rules", "Select OpenHour From ProductLevel")))
+    End Sub
+
+    <Fact>
+    Public Sub DuplicatingProductsRollsBackAsAWhole()
+        CreateDatabase("pmd_rules", "INSERT INTO ProductComponent (PComponentID, ProductID, MaterialID, PGroupID) VALUES (1, 200, 100, 5);")
+        Dim duplicate As New DuplicateProductSQL()
+        Using conn = Connect("pmd_rules")
+            Dim trans = conn.BeginTransaction()
+            duplicate.AddNewShop(conn, trans, "Copy", 0)
+            duplicate.CreateMatchProductAndNewProductIDTemp(conn, trans)
+            duplicate.InsertMatchProductID(conn, trans, 100, 101)
+            duplicate.UpdateProductComponentForProductSet(conn, trans, "(5)")
+            Assert.Equal(101, CInt(duplicate.GetAllProductComponent(conn, trans, 5, 200).Rows(0)("MaterialID")))
+            trans.Rollback()
+        End Using
+        Assert.Equal(0L, CLng(Scalar("pmd_rules", "Select Count(*) From ProductLevel")))
+        Assert.Equal(100, CInt(Scalar("pmd_rules", "Select MaterialID From ProductComponent")))
     End Sub
 End Class

@@ -6,7 +6,7 @@ Public Class ToolTests
 
     <Fact>
     Public Sub PreferenceSavesDaysAndAdvanceMode()
-        Dim shownDays As String = Nothing
+        Dim shownDays As String = Nothing, version As String = Nothing
         RunProgram(Settings("<entry name=""MaxFileDayInBackup"">45</entry>"), Sub(main)
                                                                                Exec("pmd_tool", "Select 1")
                                                                                Dim profile As New AMS.Profile.Xml With {.Name = SettingsPath}
@@ -14,12 +14,14 @@ Public Class ToolTests
                                                                                Dim frm As New frmSetPreference()
                                                                                frm.Show()
                                                                                shownDays = frm.txtMaxFileDayInBackup.Text
+                                                                               version = frm.lblManageDataVersion.Text
                                                                                frm.txtMaxFileDayInBackup.Text = "15"
                                                                                frm.chkExportAdvanceMode.Checked = True
                                                                                frm.xcmdOk.PerformClick()
                                                                                frm.Close()
                                                                            End Sub)
         Assert.Equal("60", shownDays)
+        Assert.EndsWith(" = 6.3.0.3", version)
         Dim saved As New AMS.Profile.Xml With {.Name = SettingsPath}
         Assert.Equal("15", saved.GetValue("ManageDataSetting", "MaxFileDayInBackup", ""))
         Assert.Equal("2", saved.GetValue("ManageDataSetting", "ExportDataMode", ""))
