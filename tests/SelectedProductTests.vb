@@ -5,6 +5,17 @@ INSERT INTO ProductGroup (ProductGroupID, ProductLevelID, ProductGroupCode, Prod
 INSERT INTO ProductDept (ProductDeptID, ProductGroupID, ProductDeptCode, ProductDeptName) VALUES (41, 40, 'D4', 'Rice');
 INSERT INTO Products (ProductID, ProductDeptID, ProductCode, ProductName) VALUES (400, 41, 'P300', 'Fried Rice');"
 
+    ''' <summary>From the ticked regions, chooses every product of Shop Three's Rice and validates.</summary>
+    Private Shared Sub ValidateRiceOfShopThree(frm As frmExportDataSelectedProduct)
+        frm.xcmdExportNext.PerformClick()
+        frm.cboSelectExportProductLevel.SelectedIndex = 2
+        frm.cboExportProductGroup.SelectedIndex = 1
+        frm.cboExportProductDept.SelectedIndex = 1
+        frm.xcmdSelectAllExportProductData.PerformClick()
+        frm.xcmdExportNext.PerformClick()
+        frm.xcmdValidateExportProduct.PerformClick()
+    End Sub
+
     <Fact>
     Public Sub ExportButtonSendsEachTargetShopItsOwnProductsOfTheChosenCodes()
         CreateDatabase("pmd_sp", RegionSeed("pmd_sp", "pmd_sp2") & ShopFourProduct)
@@ -15,13 +26,7 @@ INSERT INTO Products (ProductID, ProductDeptID, ProductCode, ProductName) VALUES
                                                         frm.Show()
                                                         frm.lvwExportRegion.Items(0).Checked = True
                                                         frm.lvwExportRegion.Items(1).Checked = True
-                                                        frm.xcmdExportNext.PerformClick()
-                                                        frm.cboSelectExportProductLevel.SelectedIndex = 2
-                                                        frm.cboExportProductGroup.SelectedIndex = 1
-                                                        frm.cboExportProductDept.SelectedIndex = 1
-                                                        frm.xcmdSelectAllExportProductData.PerformClick()
-                                                        frm.xcmdExportNext.PerformClick()
-                                                        frm.xcmdValidateExportProduct.PerformClick()
+                                                        ValidateRiceOfShopThree(frm)
                                                         ' Shop Five has no P300; going back and leaving its region out clears it.
                                                         problemsWithShopFive = frm.lvwValidateExportProductData.Items.Count
                                                         For i As Integer = 1 To 3
@@ -56,13 +61,7 @@ INSERT INTO Products (ProductID, ProductDeptID, ProductCode, ProductName) VALUES
                                                            Dim frm As New frmExportDataSelectedProduct()
                                                            frm.Show()
                                                            frm.lvwExportRegion.Items(1).Checked = True
-                                                           frm.xcmdExportNext.PerformClick()
-                                                           frm.cboSelectExportProductLevel.SelectedIndex = 2
-                                                           frm.cboExportProductGroup.SelectedIndex = 1
-                                                           frm.cboExportProductDept.SelectedIndex = 1
-                                                           frm.xcmdSelectAllExportProductData.PerformClick()
-                                                           frm.xcmdExportNext.PerformClick()
-                                                           frm.xcmdValidateExportProduct.PerformClick()
+                                                           ValidateRiceOfShopThree(frm)
                                                            ' Shop Four has no name to show in the progress.
                                                            firstError = Record.Exception(Sub() frm.xcmdExportData.PerformClick())
                                                            Exec("pmd_sp", "UPDATE ProductLevel Set ProductLevelName = 'Shop Four' Where ProductLevelID = 4")
