@@ -176,8 +176,8 @@ Public Class frmTransferDataDirectLink
         'export data
         Dim intCount As Integer
 
-        ' Flag shared across the program. It is set before any work starts and cleared below only
-        ' after all loops finish.
+        ' Flag shared across the program. It is set before any work starts and cleared below once
+        ' the loops finish or fail.
         If bolExportDataWorking = True Then
             Dim strMessage As String
 
