@@ -64,8 +64,8 @@ Module ManageMainModule
             If programType = ProgramFor.HeadQuarter Then
                 Dim tmpCentralizeMode As String = xmlProfile.GetValue("ManageDataSetting", "CentralizeMode", "0")
                 If IsNumeric(tmpCentralizeMode) Then
-                    Dim intMaxDayInBackup As Integer = CInt(tmpCentralizeMode)
-                    If intMaxDayInBackup = 1 Then
+                    Dim intCentralizeMode As Integer = CInt(tmpCentralizeMode)
+                    If intCentralizeMode = 1 Then
                         isCentralizeMode = True
                     Else
                         isCentralizeMode = False
@@ -106,10 +106,8 @@ Module ManageMainModule
             Select Case programType
                 Case ProgramFor.HeadQuarter
                     manageProgramFor = pRoMiSe_ManageData_Class.ProgramFor.HeadQuarter
-                    Exit Select
                 Case ProgramFor.Branch
                     manageProgramFor = pRoMiSe_ManageData_Class.ProgramFor.Branch
-                    Exit Select
             End Select
             clsImportExportData = New pRoMiSeExportImportDataProcess(IPAddress, DBName, LoginRegionID, LoginComputerID, strManageDataDirectory, strCurrentDirectory, maxFileDayInBackupFolder, manageProgramFor)
             If isCentralizeMode = True Then
