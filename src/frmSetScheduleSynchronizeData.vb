@@ -57,7 +57,6 @@ Public Class frmSetScheduleSynchronizeData
 
         ' Declare variable
         Dim intIndex As Integer
-        Dim intIndexOnDataTable As Integer
         ' Check Data in listbox 
         If lstTransferData.Items.Count = 0 Then
             Exit Sub
@@ -144,7 +143,6 @@ Public Class frmSetScheduleSynchronizeData
     Private Sub xcmdRemoveSelectTransferDataAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles xcmdRemoveSelectTransferDataAll.Click
         ' Declare variable
         Dim intIndex As Integer
-        Dim intIndexOnDataTable As Integer
 
         ' Check data from listbox
         If lstSelectTransferData.Items.Count = 0 Then
@@ -203,7 +201,6 @@ Public Class frmSetScheduleSynchronizeData
 
         ' Declare variable
         Dim intIndex As Integer
-        Dim intIndexOnDataTable As Integer
         ' Check Data in listbox 
         If lstExportData.Items.Count = 0 Then
             Exit Sub
@@ -285,7 +282,6 @@ Public Class frmSetScheduleSynchronizeData
     Private Sub xcmdRemoveSelectExportDataAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles xcmdRemoveSelectExportDataAll.Click
         ' Declare variable
         Dim intIndex As Integer
-        Dim intIndexOnDataTable As Integer
 
         ' Check data from listbox
         If lstSelectExportData.Items.Count = 0 Then
@@ -402,27 +398,28 @@ Public Class frmSetScheduleSynchronizeData
     ''' </summary>
     Private Sub InitailReadScheduleFromXMLFile()
 
-        Dim strIgnoreExportDataTypeIDListArray(), strTransferDataTypeIDListArray() As String
+        Dim strExportDataTypeIDListArray(), strTransferDataTypeIDListArray() As String
         Dim ni, intNumOfDataIndexOnDT As Integer
-        Dim strDatatypeIDOnExportProgram, strTransferDataType As String
+        Dim strDatatypeIDOnExportProgram, strDatatypeIDOnTransferProgram As String
+        Dim strDataTypeName, strDataTypeDescription As String
 
         strDatatypeIDOnExportProgram = Trim(GlobalVariable.xmlProfile.GetValue("ManageDataSetting", "ExportDataType", ""))
         If strDatatypeIDOnExportProgram = "" Then
             ' This gives a zero-length array, so the loop below runs no times for an empty
             ' setting.
-            ReDim strIgnoreExportDataTypeIDListArray(-1)
+            ReDim strExportDataTypeIDListArray(-1)
         Else
             ' Splitting "3, 7" on "," gives "3" and " 7". The numeric comparison below converts
             ' the entry to a number, so the leading space does not stop a match.
-            strIgnoreExportDataTypeIDListArray = strDatatypeIDOnExportProgram.Split(",")
+            strExportDataTypeIDListArray = strDatatypeIDOnExportProgram.Split(",")
         End If
 
         ' This key is read in every mode, but it is used only inside the centralized-mode block.
-        strDatatypeIDOnExportProgram = Trim(GlobalVariable.xmlProfile.GetValue("ManageDataSetting", "TranferToBranchDataType", ""))
-        If strDatatypeIDOnExportProgram = "" Then
+        strDatatypeIDOnTransferProgram = Trim(GlobalVariable.xmlProfile.GetValue("ManageDataSetting", "TranferToBranchDataType", ""))
+        If strDatatypeIDOnTransferProgram = "" Then
             ReDim strTransferDataTypeIDListArray(-1)
         Else
-            strTransferDataTypeIDListArray = strDatatypeIDOnExportProgram.Split(",")
+            strTransferDataTypeIDListArray = strDatatypeIDOnTransferProgram.Split(",")
         End If
 
         Call Me.lstSelectExportData.Items.Clear()
@@ -431,18 +428,18 @@ Public Class frmSetScheduleSynchronizeData
         ' The selected list follows the order of the saved string. An ID with no available row is
         ' skipped. A repeated ID matches nothing the second time, because its row has already been
         ' moved.
-        For ni = 0 To strIgnoreExportDataTypeIDListArray.Length - 1
+        For ni = 0 To strExportDataTypeIDListArray.Length - 1
 
             For intNumOfDataIndexOnDT = 0 To Me.dtExportDataType.Rows.Count - 1
 
-                If CInt(Me.dtExportDataType.Rows(intNumOfDataIndexOnDT)("DataTypeID")) = strIgnoreExportDataTypeIDListArray(ni) Then
+                If CInt(Me.dtExportDataType.Rows(intNumOfDataIndexOnDT)("DataTypeID")) = strExportDataTypeIDListArray(ni) Then
                     ' This relies on list item i matching row i of the table, as filled by the
                     ' loader.
                     Call Me.lstSelectExportData.Items.Add(Me.lstExportData.Items(intNumOfDataIndexOnDT))
-                    strTransferDataType = Me.dtExportDataType.Rows(intNumOfDataIndexOnDT)("DataTypeName")
-                    strDatatypeIDOnExportProgram = Me.dtExportDataType.Rows(intNumOfDataIndexOnDT)("DataTypeDescription")
+                    strDataTypeName = Me.dtExportDataType.Rows(intNumOfDataIndexOnDT)("DataTypeName")
+                    strDataTypeDescription = Me.dtExportDataType.Rows(intNumOfDataIndexOnDT)("DataTypeDescription")
                     ' The ID stored is the saved string entry, not the value taken from the row.
-                    Call ExportDataInControlModule.InsertDataIntoExportDataTypeDataTable(Me.dtSelectExportDataType, strIgnoreExportDataTypeIDListArray(ni), strTransferDataType, strDatatypeIDOnExportProgram)
+                    Call ExportDataInControlModule.InsertDataIntoExportDataTypeDataTable(Me.dtSelectExportDataType, strExportDataTypeIDListArray(ni), strDataTypeName, strDataTypeDescription)
 
                     Call Me.lstExportData.Items.RemoveAt(intNumOfDataIndexOnDT)
                     Call Me.dtExportDataType.Rows.RemoveAt(intNumOfDataIndexOnDT)
@@ -465,9 +462,9 @@ Public Class frmSetScheduleSynchronizeData
 
                     If CInt(Me.dtTransferDataType.Rows(intNumOfDataIndexOnDT)("DataTypeID")) = strTransferDataTypeIDListArray(ni) Then
                         Call Me.lstSelectTransferData.Items.Add(Me.lstTransferData.Items(intNumOfDataIndexOnDT))
-                        strTransferDataType = Me.dtTransferDataType.Rows(intNumOfDataIndexOnDT)("DataTypeName")
-                        strDatatypeIDOnExportProgram = Me.dtTransferDataType.Rows(intNumOfDataIndexOnDT)("DataTypeDescription")
-                        Call ExportDataInControlModule.InsertDataIntoExportDataTypeDataTable(Me.dtSelectTransferDataType, strTransferDataTypeIDListArray(ni), strTransferDataType, strDatatypeIDOnExportProgram)
+                        strDataTypeName = Me.dtTransferDataType.Rows(intNumOfDataIndexOnDT)("DataTypeName")
+                        strDataTypeDescription = Me.dtTransferDataType.Rows(intNumOfDataIndexOnDT)("DataTypeDescription")
+                        Call ExportDataInControlModule.InsertDataIntoExportDataTypeDataTable(Me.dtSelectTransferDataType, strTransferDataTypeIDListArray(ni), strDataTypeName, strDataTypeDescription)
 
                         Call Me.lstTransferData.Items.RemoveAt(intNumOfDataIndexOnDT)
                         ' This is the same move-and-exit pattern as the export loop, applied to
@@ -483,66 +480,66 @@ Public Class frmSetScheduleSynchronizeData
     Private Sub frmSetScheduleSynchronizeData_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
 
-10:     Me.dtExportDataType = New DataTable
-20:     Me.dtSelectExportDataType = New DataTable
-30:     Call ExportDataInControlModule.CreateColumnForExportDataTypeDataTable(Me.dtExportDataType)
-40:     Call ExportDataInControlModule.CreateColumnForExportDataTypeDataTable(Me.dtSelectExportDataType)
+        Me.dtExportDataType = New DataTable
+        Me.dtSelectExportDataType = New DataTable
+        Call ExportDataInControlModule.CreateColumnForExportDataTypeDataTable(Me.dtExportDataType)
+        Call ExportDataInControlModule.CreateColumnForExportDataTypeDataTable(Me.dtSelectExportDataType)
 
-50:     If GlobalVariable.isCentralizeMode = True Then
-60:         Me.dtTransferDataType = New DataTable
-70:         Me.dtSelectTransferDataType = New DataTable
-80:         Call ExportDataInControlModule.CreateColumnForExportDataTypeDataTable(Me.dtTransferDataType)
-90:         Call ExportDataInControlModule.CreateColumnForExportDataTypeDataTable(Me.dtSelectTransferDataType)
+        If GlobalVariable.isCentralizeMode = True Then
+            Me.dtTransferDataType = New DataTable
+            Me.dtSelectTransferDataType = New DataTable
+            Call ExportDataInControlModule.CreateColumnForExportDataTypeDataTable(Me.dtTransferDataType)
+            Call ExportDataInControlModule.CreateColumnForExportDataTypeDataTable(Me.dtSelectTransferDataType)
         End If
-100:    ' Set ข้อความใน Tab control
+        ' Set ข้อความใน Tab control
         ' The captions come from TextInControl and replace the designer texts.
         Call SetTextInButton()
 
         '===========================================================================================
-110:    ' Load Export Data จาก DB Setup
+        ' Load Export Data จาก DB Setup
         ' The available lists have to be filled before InitailReadScheduleFromXMLFile runs at the
         ' end of Load, because that step moves saved IDs out of them.
         Call ExportDataInControlModule.LoadExportDataInListBox(GlobalVariable.programType, Me.lstExportData, dtExportDataType)
 
         '===========================================================================================
-120:    If GlobalVariable.isCentralizeMode = False Then
-130:        Me.tbcExportSchedule.TabPages.Remove(tbpTransferToBranch)
+        If GlobalVariable.isCentralizeMode = False Then
+            Me.tbcExportSchedule.TabPages.Remove(tbpTransferToBranch)
 
         Else
 
             '===========================================================================================
-140:        Select Case GlobalVariable.programType
+            Select Case GlobalVariable.programType
                 ' Each program type loads its own set of transferable types into the transfer
                 ' list.
                 Case ProgramFor.HeadQuarter
-150:                Call ExportDataInControlModule.LoadExportDataInListBox(ProgramFor.HeadQuarter, Me.lstTransferData, dtTransferDataType)
+                    Call ExportDataInControlModule.LoadExportDataInListBox(ProgramFor.HeadQuarter, Me.lstTransferData, dtTransferDataType)
                 Case ProgramFor.Branch
-160:                Call ExportDataInControlModule.LoadExportDataInListBox(ProgramFor.Branch, Me.lstTransferData, dtTransferDataType)
+                    Call ExportDataInControlModule.LoadExportDataInListBox(ProgramFor.Branch, Me.lstTransferData, dtTransferDataType)
             End Select
         End If
 
 
         '===========================================================================================
-170:    Call Me.InitailReadScheduleFromXMLFile()
+        Call Me.InitailReadScheduleFromXMLFile()
 
     End Sub
     Private Sub SetTextInButton()
 
         '------Set Text in Button-------------------
-10:     Me.xcmdOk.Text = TextInControl.strTextOK
-20:     Me.xcmdCancel.Text = TextInControl.strTextCancel
-30:     Me.xcmdApplySetting.Text = TextInControl.strTextApply
+        Me.xcmdOk.Text = TextInControl.strTextOK
+        Me.xcmdCancel.Text = TextInControl.strTextCancel
+        Me.xcmdApplySetting.Text = TextInControl.strTextApply
         '-------------------------------------------
 
         ' จัดการข้อความใน GroupBox
-40:     Me.grbExportDataSetting.Text = TextInControl.strTextExportDataGroupBox
-50:     Me.grbTransferDataSetting.Text = TextInControl.strTextTransferDataGroupBox
-60:     Me.lblExportData.Text = TextInControl.strTextAvailableExportDataType
-70:     Me.lblSelectExportData.Text = TextInControl.strTextSelectExportDataType
-80:     Me.lblTransferData.Text = TextInControl.strTextAvailableTransferDataType
-90:     Me.lblSelectTransferData.Text = TextInControl.strTextSelectTransferDataType
-100:    Me.grbExportDataDescription.Text = TextInControl.strTextDataDescription
-110:    Me.Text = TextInControl.strTextHeader_SetExportSchedule
+        Me.grbExportDataSetting.Text = TextInControl.strTextExportDataGroupBox
+        Me.grbTransferDataSetting.Text = TextInControl.strTextTransferDataGroupBox
+        Me.lblExportData.Text = TextInControl.strTextAvailableExportDataType
+        Me.lblSelectExportData.Text = TextInControl.strTextSelectExportDataType
+        Me.lblTransferData.Text = TextInControl.strTextAvailableTransferDataType
+        Me.lblSelectTransferData.Text = TextInControl.strTextSelectTransferDataType
+        Me.grbExportDataDescription.Text = TextInControl.strTextDataDescription
+        Me.Text = TextInControl.strTextHeader_SetExportSchedule
 
     End Sub
 #End Region
