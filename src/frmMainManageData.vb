@@ -224,7 +224,7 @@ Public Class frmMainManageData
         Dim arrExportData(-1) As DataSet
         GlobalVariable.clsImportExportData.AutoExportRedeemRewardPointDataToHQ(manageConn, LoginRegionID, arrExportData, strMsg)
 
-        Dim arrExportDataToBranch As DataSet
+        Dim dsExportDataToBranch As DataSet
         Dim connBranch As MySqlConnection
 
         connBranch = manageDBUtil.EstablishConnection(HOST, "shabu_torronex")
@@ -234,8 +234,8 @@ Public Class frmMainManageData
 
             ' The branch import works on a copy, and the original data set is passed to the
             ' marking step.
-            arrExportDataToBranch = arrExportData(I).Copy
-            GlobalVariable.clsImportExportData.AutoImportDataSetToBranch(connBranch, arrExportDataToBranch, strMsg)
+            dsExportDataToBranch = arrExportData(I).Copy
+            GlobalVariable.clsImportExportData.AutoImportDataSetToBranch(connBranch, dsExportDataToBranch, strMsg)
 
             GlobalVariable.clsImportExportData.AutoSetDataInDataSetExportToBranchAtHQ(manageConn, arrExportData(I), strMsg)
         Next
@@ -263,7 +263,6 @@ Public Class frmMainManageData
         End If
 
         Dim connHQ As MySqlConnection
-        Dim arrExportDataToHQ As DataSet
 
         connHQ = manageDBUtil.EstablishConnection(HOST, "eat_torronex")
 
@@ -304,23 +303,21 @@ Public Class frmMainManageData
 
 
         Dim connHQ As MySqlConnection
-        Dim arrExportDataToHQ As DataSet
+        Dim dsExportDataToHQ As DataSet
 
         connHQ = manageDBUtil.EstablishConnection(HOST, "d252")
 
         For I As Integer = 0 To arrExportData.Length - 1
             ' The head office import gets a copy, and the original data set is used to mark the
             ' rows as synced at the branch.
-            arrExportDataToHQ = arrExportData(I).Copy
-            GlobalVariable.clsImportExportData.SyncData_ImportDataSetToDatabase(connHQ, arrExportDataToHQ, strMsg)
+            dsExportDataToHQ = arrExportData(I).Copy
+            GlobalVariable.clsImportExportData.SyncData_ImportDataSetToDatabase(connHQ, dsExportDataToHQ, strMsg)
             GlobalVariable.clsImportExportData.SyncData_UpdateSuccessSyncData(manageConn, arrExportData(I), strMsg)
         Next
         connHQ.Close()
     End Sub
 
     Private Sub xcmdTestExportEachTerminal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles xcmdTestExportEachTerminal.Click
-        Dim strMsg As String = ""
-
         GlobalVariable.clsImportExportData.ExportConfigTableToEachTerminal(manageConn, 4)
     End Sub
 
