@@ -739,16 +739,16 @@ Public Class frmExportDataWizzard
             Case ExportDataWizzardFormType.ExportDataWizzard
                 Select Case GlobalVariable.programType
                     Case ProgramFor.HeadQuarter
-                        Me.currentDataGroupFor = 2
+                        Me.currentDataGroupFor = DataGroupFor.Shop
                     Case ProgramFor.Branch
-                        Me.currentDataGroupFor = 1
+                        Me.currentDataGroupFor = DataGroupFor.HeadQuarter
                 End Select
             Case ExportDataWizzardFormType.TransferDataDirectLink
                 Select Case GlobalVariable.programType
                     Case ProgramFor.HeadQuarter
-                        Me.currentDataGroupFor = 1
+                        Me.currentDataGroupFor = DataGroupFor.HeadQuarter
                     Case ProgramFor.Branch
-                        Me.currentDataGroupFor = 2
+                        Me.currentDataGroupFor = DataGroupFor.Shop
                 End Select
         End Select
         Call Me.LoadDataTypeGroupIntoCombo()

@@ -126,9 +126,9 @@ Public Class frmSetDataTypeGroup
         ' Other program types leave it at 0.
         Select Case programType
             Case ProgramFor.HeadQuarter
-                currentDataGroupFor = 2
+                currentDataGroupFor = DataGroupFor.Shop
             Case ProgramFor.Branch
-                currentDataGroupFor = 1
+                currentDataGroupFor = DataGroupFor.HeadQuarter
         End Select
 
         LoadDataTypeGroupIntoCombo()

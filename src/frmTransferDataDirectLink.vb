@@ -1,6 +1,3 @@
-Imports pRoMiSe_ManageData_Class.GlobalVariable
-Imports pRoMiSe_ManageData_Class.clsImportExportData
-Imports pRoMiSe_ManageData_Class.clsImportExportData.ImportData
 Imports pRoMiSeUtil.pRoMiSeUtil
 
 Public Class frmTransferDataDirectLink
@@ -372,7 +369,7 @@ Public Class frmTransferDataDirectLink
 
     Private Sub LoadAllRegionNotCurrentRegionIntoListview()
         'list all region that isn`t current export region
-        Dim intConsignRegionID As Integer
+        Dim intCurrentRegionID As Integer
         Dim bolNewRegion As Boolean
         Dim dtbRegionShopTable As DataTable
         Dim intCount As Integer
@@ -393,7 +390,7 @@ Public Class frmTransferDataDirectLink
             ElseIf intCount = 0 Then
                 bolNewRegion = False
 
-                intConsignRegionID = CType(dtbRegionShopTable.Rows(intCount)("RegionID"), Integer)
+                intCurrentRegionID = CType(dtbRegionShopTable.Rows(intCount)("RegionID"), Integer)
                 If Not IsDBNull(dtbRegionShopTable.Rows(intCount)("RegionName")) Then
                     strRegionName = CType(dtbRegionShopTable.Rows(intCount)("RegionName"), String)
                 Else
@@ -401,7 +398,7 @@ Public Class frmTransferDataDirectLink
                     strRegionName = dtbRegionShopTable.Rows(intCount)("RegionID")
                 End If
 
-            ElseIf intConsignRegionID <> dtbRegionShopTable.Rows(intCount)("RegionID") Then
+            ElseIf intCurrentRegionID <> dtbRegionShopTable.Rows(intCount)("RegionID") Then
                 'check that new region is new insert on listview
                 bolNewRegion = True
 
@@ -418,7 +415,7 @@ Public Class frmTransferDataDirectLink
                 End If
 
                 'insert listview with select region 
-                InsertRegionIntoListView(lvwExportRegion, strRegionName, strshopInRegion, CType(intConsignRegionID, Integer))
+                InsertRegionIntoListView(lvwExportRegion, strRegionName, strshopInRegion, intCurrentRegionID)
 
                 'Clear text for add new sub region
                 strshopInRegion = ""
@@ -429,7 +426,7 @@ Public Class frmTransferDataDirectLink
                     Exit For
                 End If
 
-                intConsignRegionID = CType(dtbRegionShopTable.Rows(intCount)("RegionID"), Integer)
+                intCurrentRegionID = CType(dtbRegionShopTable.Rows(intCount)("RegionID"), Integer)
                 If Not IsDBNull(dtbRegionShopTable.Rows(intCount)("RegionName")) Then
                     strRegionName = CType(dtbRegionShopTable.Rows(intCount)("RegionName"), String)
                 Else
@@ -444,7 +441,7 @@ Public Class frmTransferDataDirectLink
         Next
     End Sub
 
-    Private Sub frmExportDataWizzard_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmTransferDataDirectLink_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         'set data for program
         bolSelectExportRegion = False
@@ -453,7 +450,7 @@ Public Class frmTransferDataDirectLink
 
         ' currentDataGroupFor must be set here, before the group combo and the product button use
         ' it below.
-        Select Case CType(programType, ProgramFor)
+        Select Case programType
             Case ProgramFor.Branch
                 currentDataGroupFor = CType(DataGroupFor.Shop, Integer)
 
