@@ -1,6 +1,4 @@
 Imports POSMySQL.POSControl
-Imports POSMySQL.POSModels
-Imports POSLangFunctionV6.LANG
 
 
 Public Class DuplicateProductSQL
@@ -239,7 +237,6 @@ Public Class DuplicateProductSQL
         Dim tempSTRING As String
 
         For rowIdx = 0 To TableStructure.Rows.Count - 1
-            Dim fieldName As String = TableStructure.Rows(rowIdx).Item("Field")
             ' Column names are compared case-insensitively. The key check runs before the link
             ' check, so if both names are the same column, newKeyID wins.
             If UCase(TableStructure.Rows(rowIdx).Item("Field")) = UCase(strKeyName) Then
@@ -281,7 +278,6 @@ Public Class DuplicateProductSQL
     Public Function DuplicateNewProduct(ByVal objCnn As MySql.Data.MySqlClient.MySqlConnection, ByVal objTrans As MySql.Data.MySqlClient.MySqlTransaction, ByVal AddData As DataRow, ByVal TableName As String, ByVal keyName As String, ByVal linkColName As String, ByVal linkColID As Integer, ByVal tableInfo As DataTable) As Integer
         Dim Values As DataTable, fList(1) As String
         Dim sqlAccess As String
-        Dim infomation As String
         Dim strSQL As String
         Dim newID As Integer
         Try
@@ -300,7 +296,6 @@ Public Class DuplicateProductSQL
             sqlAccess = "Insert INTO " & TableName & " (" & fList(0) & ") values (" & fList(1) & ")"
             If Trim(sqlAccess) <> "" Then
                 Me.DBUtil.sqlExecute(sqlAccess, objCnn, objTrans)
-                infomation = vbLf & sqlAccess
             End If
 
         Catch ex As Exception
