@@ -57,20 +57,20 @@ Public Class ListImportExportFileInFolderAndImportDetailMySQL
     Public Function InsertDataIntoImportExportFileReportTempTable(ByVal objCnn As MySql.Data.MySqlClient.MySqlConnection, _
                              ByVal regionID As Integer, ByVal dataType As Integer, ByVal fromProductLevelID As Integer, _
                             ByVal toProductLevelID As String, ByVal fileDateTime As Date, ByVal fileName As String) As Integer
-        Dim sSQL, exportTransferLogStr As String
+        Dim sSQL, strFileDateTime As String
 
         ' The formatted value is placed into the SQL with no added quotes, so the formatter's
         ' output must already be a complete literal. "NULL" is left unquoted so the column
         ' receives SQL NULL.
         If Not IsDBNull(fileDateTime) Then
-            exportTransferLogStr = pRoMiSeUtil.pRoMiSeUtil.FormatDateTimeForMySQL(fileDateTime)
+            strFileDateTime = pRoMiSeUtil.pRoMiSeUtil.FormatDateTimeForMySQL(fileDateTime)
         Else
-            exportTransferLogStr = "NULL"
+            strFileDateTime = "NULL"
         End If
 
         'Insert Data into import export file report temp table
         sSQL = "Insert INTO ImportExportFileReportTemp" & GlobalVariable.LoginComputerID & " (RegionID, DataType, FromProductLevelID, ToProductLevelID, FileDateTime, FileName)  " _
-                & "VALUES(" & regionID & ", " & dataType & ", " & fromProductLevelID & ", " & toProductLevelID & ", " & exportTransferLogStr & ", '" & Replace(Replace(fileName, "\", "\\"), "'", "''") & "'); "
+                & "VALUES(" & regionID & ", " & dataType & ", " & fromProductLevelID & ", " & toProductLevelID & ", " & strFileDateTime & ", '" & Replace(Replace(fileName, "\", "\\"), "'", "''") & "'); "
         ' Backslashes are doubled because MySQL treats them as escapes in string literals, and
         ' single quotes are doubled. For example, a\b's.txt is stored through the literal
         ' 'a\\b''s.txt'.
@@ -397,8 +397,8 @@ Public Class ListImportExportFileInFolderAndImportDetailMySQL
         Dim sSQL As String
         ' The day runs from viewDate up to, but not including, the midnight after it. Senders in
         ' the current region are excluded.
-        Dim toFormDateTime As String = pRoMiSeUtil.pRoMiSeUtil.FormatDateTimeForMySQL(viewDate)
-        Dim toDateDateTime As String = pRoMiSeUtil.pRoMiSeUtil.FormatDateTimeForMySQL(viewDate.AddDays(1))
+        Dim fromDateTime As String = pRoMiSeUtil.pRoMiSeUtil.FormatDateTimeForMySQL(viewDate)
+        Dim toDateTime As String = pRoMiSeUtil.pRoMiSeUtil.FormatDateTimeForMySQL(viewDate.AddDays(1))
 
         sSQL = "Insert INTO TransferLogImportDetailTemp" & GlobalVariable.LoginComputerID & " (LogID, GroupType, DataType, " _
                 & "FromRegionID, FromProductLevelID, ToProductLevelID, FileName,   LogDateTime) " _
@@ -407,8 +407,8 @@ Public Class ListImportExportFileInFolderAndImportDetailMySQL
                 & " From ProductRegion pr, TransferDataLog tl " _
                 & " Where tl.GroupType = " & EnumTransferDataGroupType.ImportShopDataGroup _
                 & " AND tl.ResultCode = 2 AND " _
-                & " tl.LogDateTime >= " & toFormDateTime _
-                & " AND  tl.LogDateTime < " & toDateDateTime _
+                & " tl.LogDateTime >= " & fromDateTime _
+                & " AND  tl.LogDateTime < " & toDateTime _
                 & " AND pr.ProductLevelID = tl.FromShopID AND " _
                 & " pr.RegionID <> " & currentRegionID
 
@@ -459,19 +459,19 @@ Public Class ListImportExportFileInFolderAndImportDetailMySQL
 
     Public Function ListFileInfoforImportDetailReport(ByVal objCnn As MySql.Data.MySqlClient.MySqlConnection, ByVal productLevelID As Integer, ByVal viewDate As Date) As DataTable
         Dim sSQL As String
-        Dim toFromDateTime As String
-        Dim toDateDateTime As String
+        Dim fromDateTime As String
+        Dim toDateTime As String
         ' These bounds are formatted as dates only, unlike the date-time bounds used to fill
         ' the table, so any time part of viewDate is dropped.
-        toFromDateTime = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(viewDate)
-        toDateDateTime = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(viewDate.AddDays(1))
+        fromDateTime = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(viewDate)
+        toDateTime = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(viewDate.AddDays(1))
 
         sSQL = "Select pl.ProductLevelID, pl.ProductLevelName, tdd.DataType, td.DataTypeName, " _
             & " tdd.FileName, tdd.LogDateTime as FileDateTime From ProductLevel pl, TransferLogImportDetailTemp" & GlobalVariable.LoginComputerID & " tdd, " _
             & "TransferDataType td Where pl.Deleted = 0 AND (pl.IsShop = 1 OR pl.IsInv = 1) AND " _
             & " pl.ProductLevelID = tdd.FromProductLevelID AND tdd.ToProductLevelID = " & productLevelID _
-            & " AND  tdd.LogDateTime >= " & toFromDateTime _
-            & " AND tdd.LogDateTime <= " & toDateDateTime _
+            & " AND  tdd.LogDateTime >= " & fromDateTime _
+            & " AND tdd.LogDateTime <= " & toDateTime _
             & " AND  tdd.DataType = td.DataTypeID Order by pl.ProductLevelName, tdd.DataType "
 
         Return DBUtil.List(sSQL, objCnn)

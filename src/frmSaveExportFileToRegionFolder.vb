@@ -53,7 +53,7 @@ Public Class frmSaveExportFileToRegionFolder
         For row_trace = 0 To lvwExportRegion.Items.Count - 1
             If lvwExportRegion.Items.Item(row_trace).Checked = True Then
                 regionIDList = regionIDList & _
-                lvwExportRegion.Items.Item(row_trace).SubItems(3).Text & ", "
+                lvwExportRegion.Items.Item(row_trace).SubItems(POSITION_REGIONID).Text & ", "
             End If
         Next
 
@@ -96,7 +96,7 @@ Public Class frmSaveExportFileToRegionFolder
         For row_trace = 0 To lvwExportRegion.Items.Count - 1
             If lvwExportRegion.Items.Item(row_trace).Checked = True Then
                 regionIDList = regionIDList & _
-                lvwExportRegion.Items.Item(row_trace).SubItems(3).Text & ", "
+                lvwExportRegion.Items.Item(row_trace).SubItems(POSITION_REGIONID).Text & ", "
             End If
         Next
 
@@ -159,7 +159,7 @@ Public Class frmSaveExportFileToRegionFolder
 
         Dim regionName As String
         Dim lRegionID As Integer
-        Dim lRegionID_bef As Boolean
+        Dim bolNewRegion As Boolean
         Dim shopInRegion As String
         Dim dtblRegion As DataTable
         regionName = ""
@@ -175,9 +175,9 @@ Public Class frmSaveExportFileToRegionFolder
         ' (1,A),(1,B),(2,C) give "A, B" for region 1 and "C" for region 2.
         For rowIndex As Integer = 0 To dtblRegion.Rows.Count
             If rowIndex = dtblRegion.Rows.Count Then
-                lRegionID_bef = True
+                bolNewRegion = True
             ElseIf rowIndex = 0 Then
-                lRegionID_bef = False
+                bolNewRegion = False
                 lRegionID = dtblRegion.Rows(rowIndex).Item("RegionID")
                 ' A region without a name is shown by its ID instead.
                 If Not IsDBNull(dtblRegion.Rows(rowIndex).Item("RegionName")) Then
@@ -187,12 +187,12 @@ Public Class frmSaveExportFileToRegionFolder
                 End If
             Else
                 If lRegionID <> dtblRegion.Rows(rowIndex).Item("RegionID") Then
-                    lRegionID_bef = True
+                    bolNewRegion = True
                 Else
-                    lRegionID_bef = False
+                    bolNewRegion = False
                 End If
             End If
-            If lRegionID_bef = True Then
+            If bolNewRegion = True Then
                 If Trim(shopInRegion) <> "" Then
                     ' Drops the trailing ", " after the last shop name.
                     shopInRegion = Mid(shopInRegion, 1, Len(shopInRegion) - 2)

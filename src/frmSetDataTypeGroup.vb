@@ -47,16 +47,16 @@ Public Class frmSetDataTypeGroup
     End Sub
 
     Private Sub cboDataTypeGroup_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboDataTypeGroup.SelectedIndexChanged
-        Dim dataTypeGroupIDIndex As Integer
+        Dim selectedDataTypeGroupID As Integer
         Dim dt As DataTable
         Dim i As Integer
         Dim strInsertedID As String
 
         ' Reads the group ID at the combo position. This relies on the combo and the array staying
         ' in step.
-        dataTypeGroupIDIndex = dataTypeGroupID(cboDataTypeGroup.SelectedIndex)
+        selectedDataTypeGroupID = dataTypeGroupID(cboDataTypeGroup.SelectedIndex)
 
-        dt = clsTransferDataTypeSQL.ListDataTypeInCurrentGroup(manageConn, currentDataGroupFor, dataTypeGroupIDIndex)
+        dt = clsTransferDataTypeSQL.ListDataTypeInCurrentGroup(manageConn, currentDataGroupFor, selectedDataTypeGroupID)
 
         lvwSelectDataType.Items.Clear()
         strInsertedID = ""
@@ -251,22 +251,22 @@ Public Class frmSetDataTypeGroup
 
     Private Sub xcmdSaveData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles xcmdSaveData.Click
         '1. Delete all data in current group
-        Dim dataTypeGroupIDIndex As Integer
+        Dim selectedDataTypeGroupID As Integer
 
         ' With no group chosen there is nothing to save.
         If cboDataTypeGroup.SelectedIndex < 0 Then Exit Sub
-        dataTypeGroupIDIndex = dataTypeGroupID(cboDataTypeGroup.SelectedIndex)
+        selectedDataTypeGroupID = dataTypeGroupID(cboDataTypeGroup.SelectedIndex)
 
         ' The whole group is rewritten, delete first and then insert. Types moved back to the left
         ' list are dropped this way.
-        clsTransferDataTypeSQL.DeleteAllDataTypeInCurrentGroup(manageConn, currentDataGroupFor, dataTypeGroupIDIndex)
+        clsTransferDataTypeSQL.DeleteAllDataTypeInCurrentGroup(manageConn, currentDataGroupFor, selectedDataTypeGroupID)
 
         '2. Save all data in current list 
         Dim i As Integer
         ' The saved order is the row position plus one. The top row is stored as 1, the next as 2,
         ' and so on.
         For i = 0 To lvwSelectDataType.Items.Count - 1
-            clsTransferDataTypeSQL.InsertDataTypeInCurrentGroup(manageConn, currentDataGroupFor, dataTypeGroupIDIndex, CInt(lvwSelectDataType.Items(i).SubItems(POSITION_DATATYPEID).Text), i + 1)
+            clsTransferDataTypeSQL.InsertDataTypeInCurrentGroup(manageConn, currentDataGroupFor, selectedDataTypeGroupID, CInt(lvwSelectDataType.Items(i).SubItems(POSITION_DATATYPEID).Text), i + 1)
         Next
 
         System.Windows.Forms.MessageBox.Show(langManageData.GetLanguageText(3, 90, "ทำการบันทึกข้อมูลเสร็จสิ้น"), langManageData.GetLanguageText(3, 91, "Save Data Success."), MessageBoxButtons.OK, MessageBoxIcon.Information)
