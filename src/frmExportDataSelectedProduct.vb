@@ -297,10 +297,10 @@ Public Class frmExportDataSelectedProduct
         Dim dtShopInSelectedRegion As DataTable
         Dim dtSelectedRegion As DataTable
         Dim selectedRegion As String
-        Dim reachProductLevel As Integer
+        Dim fromShopID As Integer
         Dim ProductLevelIndex As Integer
 
-        Dim sqlStr2 As String
+        Dim productIDList As String
         Dim strShowProgress As String
 
         'Check is there other export working
@@ -339,15 +339,15 @@ Public Class frmExportDataSelectedProduct
                 If dtShopInSelectedRegion.Rows.Count > 0 Then
                     ' The first login-region shop is the source level passed to the batch and to every
                     ' export call. It is -1 when the region has no shop.
-                    reachProductLevel = dtShopInSelectedRegion.Rows(0).Item("ProductLevelID")
+                    fromShopID = dtShopInSelectedRegion.Rows(0).Item("ProductLevelID")
                 Else
-                    reachProductLevel = -1
+                    fromShopID = -1
                 End If
 
                 If GlobalVariable.isCentralizeMode Then
                     ' A batch detail is created only in centralize mode; otherwise -1 is passed to
                     ' each export.
-                    batchDetailID = GlobalVariable.clsImportExportData.CreateNewBatchDetailForExportData(GlobalVariable.manageConn, reachProductLevel)
+                    batchDetailID = GlobalVariable.clsImportExportData.CreateNewBatchDetailForExportData(GlobalVariable.manageConn, fromShopID)
                 Else
                     batchDetailID = -1
                 End If
@@ -363,8 +363,8 @@ Public Class frmExportDataSelectedProduct
                     SetDisplayProgress(lblDataProgress, pgbDataProgress, strShowProgress, currentProgress)
                     ' The string from the temp-table lookup is passed as is to the export for this
                     ' target shop.
-                    sqlStr2 = clsExportProductSQL.ListGroupOfProductIDFromExportSelectProductDataTemp(GlobalVariable.manageConn, dtSelectedRegion.Rows(ProductLevelIndex).Item("ProductLevelID"))
-                    GlobalVariable.clsImportExportData.ExportSelectProductDataToSendFolder(GlobalVariable.manageConn, dtSelectedRegion.Rows(ProductLevelIndex).Item("RegionID"), reachProductLevel, dtSelectedRegion.Rows(ProductLevelIndex).Item("ProductLevelID"), sqlStr2, GlobalVariable.LoginStaffID, batchDetailID)
+                    productIDList = clsExportProductSQL.ListGroupOfProductIDFromExportSelectProductDataTemp(GlobalVariable.manageConn, dtSelectedRegion.Rows(ProductLevelIndex).Item("ProductLevelID"))
+                    GlobalVariable.clsImportExportData.ExportSelectProductDataToSendFolder(GlobalVariable.manageConn, dtSelectedRegion.Rows(ProductLevelIndex).Item("RegionID"), fromShopID, dtSelectedRegion.Rows(ProductLevelIndex).Item("ProductLevelID"), productIDList, GlobalVariable.LoginStaffID, batchDetailID)
                 Next
             Finally
                 ' Cleared, also after an error, so another export can start.
@@ -394,8 +394,8 @@ Public Class frmExportDataSelectedProduct
     End Sub
 
     Private Sub LoadAllRegionNotCurrentRegionIntoListview()
-        Dim cloneRegionID As Integer
-        Dim bolCheck As Boolean
+        Dim currentRegionID As Integer
+        Dim bolNewRegion As Boolean
         Dim dt As DataTable
         Dim rowIndex As Integer
         Dim strTempShopName As String
@@ -414,10 +414,10 @@ Public Class frmExportDataSelectedProduct
         For rowIndex = 0 To dt.Rows.Count
 
             If rowIndex = dt.Rows.Count Then
-                bolCheck = True
+                bolNewRegion = True
             ElseIf rowIndex = 0 Then
-                bolCheck = False
-                cloneRegionID = dt.Rows(rowIndex).Item("RegionID")
+                bolNewRegion = False
+                currentRegionID = dt.Rows(rowIndex).Item("RegionID")
                 If Not IsDBNull(dt.Rows(rowIndex).Item("RegionName")) Then
                     regionName = dt.Rows(rowIndex).Item("RegionName")
                 Else
@@ -425,26 +425,26 @@ Public Class frmExportDataSelectedProduct
                     regionName = dt.Rows(rowIndex).Item("RegionID")
                 End If
             Else
-                If cloneRegionID <> dt.Rows(rowIndex).Item("RegionID") Then
-                    bolCheck = True
+                If currentRegionID <> dt.Rows(rowIndex).Item("RegionID") Then
+                    bolNewRegion = True
                 Else
-                    bolCheck = False
+                    bolNewRegion = False
                 End If
             End If
 
-            If bolCheck Then
+            If bolNewRegion Then
                 If Trim(strTempShopName) <> "" Then
                     ' Strips the trailing ", ", e.g. "Shop A, Shop B, " becomes "Shop A, Shop B".
                     strTempShopName = Mid(strTempShopName, 1, Len(strTempShopName) - 2)
                 End If
 
-                InsertRegionIntoListView(lvwExportRegion, regionName, strTempShopName, cloneRegionID)
+                InsertRegionIntoListView(lvwExportRegion, regionName, strTempShopName, currentRegionID)
                 strTempShopName = ""
 
                 ' Stop on the flush pass before reading a row that does not exist.
                 If rowIndex = dt.Rows.Count Then : Exit For : End If
 
-                cloneRegionID = dt.Rows(rowIndex).Item("RegionID")
+                currentRegionID = dt.Rows(rowIndex).Item("RegionID")
                 If Not IsDBNull(dt.Rows(rowIndex).Item("RegionName")) Then
                     regionName = dt.Rows(rowIndex).Item("RegionName")
                 Else

@@ -197,7 +197,7 @@ Public Class frmExportDataWizzard
         Dim datShopInRegionTable As DataTable
         Dim datRegionTable As DataTable
         Dim dataTypeExportIndex() As Integer
-        Dim i, j, m As Integer
+        Dim i, j, progressMaximum As Integer
         Dim loadDateFrom, loadDateTo As Date
         Dim loadDateFromText, loadDateToText As String
         Dim strTempRegion As String
@@ -261,11 +261,11 @@ Public Class frmExportDataWizzard
                 datRegionTable = New DataTable
             End If
             'Effect of Region
-            m = datShopInRegionTable.Rows.Count * datRegionTable.Rows.Count
-            If m = 0 Then
-                m = 1
+            progressMaximum = datShopInRegionTable.Rows.Count * datRegionTable.Rows.Count
+            If progressMaximum = 0 Then
+                progressMaximum = 1
             End If
-            Me.pgbDataProgress.Maximum = m
+            Me.pgbDataProgress.Maximum = progressMaximum
 
             'Make Select Data Type ExportDataTypeIndex Array
             '================================================================================================
@@ -324,7 +324,7 @@ Public Class frmExportDataWizzard
         Dim strExportDataType As String
         Dim datShopInRegionTable As DataTable
         Dim datRegionTable As DataTable
-        Dim i, j, m As Integer
+        Dim i, j, progressMaximum As Integer
         Dim loadDateFrom, loadDateTo As Date
         Dim loadDateFromText, loadDateToText As String
         Dim strTempRegion As String
@@ -403,11 +403,11 @@ Public Class frmExportDataWizzard
             End If
 
             'Effect of Region
-            m = Me.lvwExportDataSummary.Items.Count * datShopInRegionTable.Rows.Count * datRegionTable.Rows.Count
-            If m = 0 Then
-                m = 1
+            progressMaximum = Me.lvwExportDataSummary.Items.Count * datShopInRegionTable.Rows.Count * datRegionTable.Rows.Count
+            If progressMaximum = 0 Then
+                progressMaximum = 1
             End If
-            Me.pgbDataProgress.Maximum = m
+            Me.pgbDataProgress.Maximum = progressMaximum
 
             bolNormalExportSuccess = True
 
@@ -464,7 +464,7 @@ Public Class frmExportDataWizzard
                         currentProgress = currentProgress + 1
                         ' Value must never pass Maximum, or the progress bar throws. This count rises
                         ' once per innermost call, which is data types × source shops × target shops,
-                        ' so it ends exactly at m.
+                        ' so it ends exactly at progressMaximum.
                         Me.pgbDataProgress.Value = currentProgress
                         Me.pgbDataProgress.Refresh()
 
@@ -496,7 +496,7 @@ Public Class frmExportDataWizzard
         Dim strExportDataType As String
         Dim datShopInRegionTable As DataTable
         Dim datRegionTable As DataTable
-        Dim i, j, m As Integer
+        Dim i, j, progressMaximum As Integer
         Dim loadDateFrom, loadDateTo As Date
         Dim loadDateFromText, loadDateToText As String
         Dim strTempRegion As String
@@ -600,11 +600,11 @@ Public Class frmExportDataWizzard
             Next
 
             'Effect of Region
-            m = datShopInRegionTable.Rows.Count * datRegionTable.Rows.Count
-            If m = 0 Then
-                m = 1
+            progressMaximum = datShopInRegionTable.Rows.Count * datRegionTable.Rows.Count
+            If progressMaximum = 0 Then
+                progressMaximum = 1
             End If
-            Me.pgbDataProgress.Maximum = m
+            Me.pgbDataProgress.Maximum = progressMaximum
 
             For i = 0 To datShopInRegionTable.Rows.Count - 1
                 For j = 0 To datRegionTable.Rows.Count - 1
